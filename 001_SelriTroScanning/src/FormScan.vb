@@ -1,0 +1,192 @@
+Imports System.IO
+Imports System.Management
+Imports SelriTro
+Imports SelriTro.Util
+Imports DevExpress.Utils
+Imports DevExpress.XtraEditors
+Imports DevExpress.XtraTab
+Imports DevExpress.XtraBars.Localization
+Imports DevExpress.LookAndFeel
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Public Class FormScan
+    Inherits DevExpress.XtraBars.Ribbon.RibbonForm
+
+#Region " Componenti Windows Form Designer generated "
+
+    'Richiesto da Progettazione Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    ''' <summary>
+    ''' These fields are WithEvents, so any Handles clause on them follows the field.
+    ''' Reassigning a field moves those handlers to the new object, and setting it to Nothing
+    ''' detaches them.
+    ''' </summary>
+    Friend WithEvents RibbonControl As DevExpress.XtraBars.Ribbon.RibbonControl
+    Friend WithEvents RibbonPageScanning As DevExpress.XtraBars.Ribbon.RibbonPage
+    Friend WithEvents RibbonPageGroupScanning As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonStatusBar As DevExpress.XtraBars.Ribbon.RibbonStatusBar
+    Friend WithEvents ClientPanel As DevExpress.XtraEditors.PanelControl
+    Friend WithEvents XtraTabControlScanning As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPageEsplorafile As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents BarButtonItemScantoJpg As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemScanToPdf As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemImpostaScanner As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemUscita As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroupImpostazioni As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents RibbonPageGroupUscita As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents DefaultLookAndFeel1 As DevExpress.LookAndFeel.DefaultLookAndFeel
+    Friend WithEvents BarSubItemLookAndFeel As DevExpress.XtraBars.BarSubItem
+    Friend WithEvents BarraStatus As DevExpress.XtraBars.BarStaticItem
+    Friend WithEvents SaveFileDialog1 As System.Windows.Forms.SaveFileDialog
+    Friend WithEvents Elencofile As LogicNP.FileViewControl.FileView
+    Friend WithEvents Esplorarisorse As LogicNP.FolderViewControl.FolderView
+    Friend WithEvents SplitContainerControlMain As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents SplitContainerControlSlave As DevExpress.XtraEditors.SplitContainerControl
+    Friend WithEvents StandaloneBarDockControlUniscipdf As DevExpress.XtraBars.StandaloneBarDockControl
+    Friend WithEvents BarManager1 As DevExpress.XtraBars.BarManager
+    Friend WithEvents BarUniscipdf As DevExpress.XtraBars.Bar
+    Friend WithEvents barDockControlTop As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlBottom As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlLeft As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents barDockControlRight As DevExpress.XtraBars.BarDockControl
+    Friend WithEvents GroupControlEsplorafile As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents GroupControlElencofile As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents ListBoxControlElencofile As DevExpress.XtraEditors.ListBoxControl
+    Friend WithEvents BarButtonItemNuovalista As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemSu As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemSotto As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemElimina As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemSalva As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemImpostazioniscanner As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents ApplicationMenu1 As DevExpress.XtraBars.Ribbon.ApplicationMenu
+    Friend WithEvents BarButtonItemInformazioni As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents BarButtonItemAiuto As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents RibbonPageGroupAiuto As DevExpress.XtraBars.Ribbon.RibbonPageGroup
+    Friend WithEvents XtraTabControlSpliteMerge As DevExpress.XtraTab.XtraTabControl
+    Friend WithEvents XtraTabPagemerge As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents XtraTabPageSplit As DevExpress.XtraTab.XtraTabPage
+    Friend WithEvents BarButtonItemDividiPDf As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GroupControlDivdiPdf As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents txtPdfdadividere As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents labelDividiilfiledallapagina As System.Windows.Forms.Label
+    Friend WithEvents txtDividi As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents btnDividiPdf As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnEstraiPdf As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents btnEscludipdf As DevExpress.XtraEditors.SimpleButton
+    Friend WithEvents LabelControl1alla As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtEscludia As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents txtEscludida As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LabelEscludifiledallapagina As System.Windows.Forms.Label
+    Friend WithEvents LabelControl2alla As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents txtEstraida As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents txtEstraia As DevExpress.XtraEditors.TextEdit
+    Friend WithEvents LabelEstraifiledallapagina As System.Windows.Forms.Label
+    Friend WithEvents LabelControl3inclusa As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl7inclusa As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl8inclusa As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControlinclusa As DevExpress.XtraEditors.LabelControl
+    Friend WithEvents LabelControl6inclusa As DevExpress.XtraEditors.LabelControl
+
+#End Region
+
+#Region "proprietà variabili ecc"
+#Region "campi classe"
+
+    ''' <summary>
+    ''' This imaging object belongs to the form. It is Nothing until assigned, so any use before
+    ''' then raises NullReferenceException.
+    ''' </summary>
+    Private _GdPicture As GdPicture.GdPictureImaging
+
+    'Abilitazione a salvare il file
+    Private Salvaonvia As String
+
+    ''' <summary>
+    ''' This is zero until a count is stored, so any loop bounded by it runs no times before
+    ''' then.
+    ''' </summary>
+    Private npagine As Integer
+
+    Private m_OCRLANGUAGE As String
+
+    'Timeout della scansione
+    Private m_timeout As Integer
+
+    ''' <summary>
+    ''' This is a GdPicture Tesseract dictionary value used when OCR is run. As a field it
+    ''' starts at the enum's zero member until set.
+    ''' </summary>
+    Private m_tesseractDictionnary As GdPicture.TesseractDictionary
+    Private m_language As Integer
+    'Copie da stampare
+    Private m_copies As Integer
+
+    Private m_page As Integer
+
+    'numero pagine del pdf inizio
+    Private PDFDAPAGINA As String
+
+    'numero pagine del pdf fine
+    Private PDFAPAGINA As String
+
+    ''' <summary>
+    ''' This ArrayList is untyped, so every item comes back as Object and must be cast on
+    ''' reading. It is Nothing until created, so adding to it before that fails.
+    ''' </summary>
+    Private ListaFile As System.Collections.ArrayList
+
+    ''' <summary>
+    ''' These Boolean fields all start False until code sets them.
+    ''' </summary>
+    Private ADA As Boolean
+
+    Private mantienitotto As Boolean
+
+    Private Causemerge As Boolean
+
+    Private nomefile As String
+
+    Private oldAct As Integer
+
+    Private nuovoind As Integer
+
+    Private indayday As Integer
+
+    Private IndeElencofileMan As String
+
+    Private IndicePDFSOST As Integer
+
+    ''' <summary>
+    ''' This is an Integer, so a page bound held here starts at zero. Comparisons against it
+    ''' before it is set treat every page number above zero as out of range.
+    ''' </summary>
+    Private MaxPage As Integer
+
+    Private Sorgente As String
+
+    Private DomandaOCR As Boolean
+
+    ''' <summary>
+    ''' This starts at the zero member of Dichiarazioni.EnumModuli until assigned.
+    ''' </summary>
+    Private ModuloAttivo As Dichiarazioni.EnumModuli
+
+#End Region
+#End Region
+
+    'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        ' Managed components are released only when disposing is True. On the finalizer path
+        ' other managed objects may already be finalized, and components stays Nothing when no
+        ' designer component needs it.
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        ' The base call runs on both paths so the RibbonForm always releases its own window
+        ' handle and child controls.
+        MyBase.Dispose(disposing)
+    End Sub
+
+End Class
