@@ -273,6 +273,11 @@ Public Class Versione
         End Set
     End Property
 
+    Public Sub New()
+        ' Without a session the object goes to the default one.
+        MyBase.New(Session.DefaultSession)
+    End Sub
+
     Public Sub New(ByVal session As Session)
         ' This constructor is used when an object is loaded from a persistent storage.
         MyBase.New(session)

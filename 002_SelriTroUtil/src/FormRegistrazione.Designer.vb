@@ -1,5 +1,5 @@
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-<Global.System.ComponentModel.LicenseProvider(GetType(ma_LicenseProvider))> _
+<Global.System.ComponentModel.LicenseProvider(GetType(RegistroDLX))> _
 Partial Class FormRegistrazione
     Inherits DevExpress.XtraEditors.XtraForm
 

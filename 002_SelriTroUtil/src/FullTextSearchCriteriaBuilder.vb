@@ -6,6 +6,14 @@ Imports DevExpress.Data.Filtering
 
 
 ''' <summary>
+''' AllWords joins the words of a field with And, AnyWord with Or.
+''' </summary>
+Public Enum FullTextSearchType
+    AllWords
+    AnyWord
+End Enum
+
+''' <summary>
 ''' Builds a filter in which each search token is ANDed with the others. Within a token the fields
 ''' are ORed, and within a field the words are combined according to SearchType.
 ''' </summary>

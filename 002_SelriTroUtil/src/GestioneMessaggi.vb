@@ -2,12 +2,12 @@ Imports System.ComponentModel
 Imports System.Data.SqlClient
 Imports DevExpress.XtraEditors
 Imports DevExpress.XtraEditors.Controls
-<LicenseProvider(GetType(LP))> _
+<LicenseProvider(GetType(RegistroDLX))> _
 Public Module GestioneMessaggi
 
 #Region "Gestione Messaggi"
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)> _
-    Public Function Xm(ByVal msg As String, ByVal exception As System.Exception, ByVal booLog As Boolean, ByVal booShowMessage As Boolean, Optional ByVal messageboxbutton As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, Optional ByVal captionmessaggio As Dichiarazioni.EnumCaptionMessaggio = Dichiarazioni.EnumCaptionMessaggio.Errore) As System.Windows.Forms.DialogResult
+    Public Function Xm(ByVal msg As String, Optional ByVal exception As System.Exception = Nothing, Optional ByVal booLog As Boolean = False, Optional ByVal booShowMessage As Boolean = True, Optional ByVal messageboxbutton As System.Windows.Forms.MessageBoxButtons = MessageBoxButtons.OK, Optional ByVal captionmessaggio As Dichiarazioni.EnumCaptionMessaggio = Dichiarazioni.EnumCaptionMessaggio.Errore) As System.Windows.Forms.DialogResult
         ' Stays empty if captionmessaggio matches none of the cases below.
         Dim _sCaption As String = String.Empty
         '¬1"errore:"

@@ -19,6 +19,9 @@ Public Module Licenza
     Private Const POS_IDCPU As Integer = 15
     Private Const POS_IDHD As Integer = 16
     Private Const POS_MODULISOFTWARE As Integer = 17
+    ' Separatori che HtmlEncode sostituisce nel testo della richiesta
+    Private Const NL As String = vbNewLine
+    Private Const TAB As String = vbTab
 
     Public Function Build(ByVal versionedaanalizzare As String) As Integer
 
@@ -203,6 +206,13 @@ Public Module Licenza
 
         System.IO.File.WriteAllText(Dichiarazioni.APP_LICENSEFILE, linea)
     End Sub
+
+    ''' <summary>
+    ''' True unless LeggiLicenza accepts the licence file.
+    ''' </summary>
+    Public Function VersioneDimostrativa() As Boolean
+        Return Not LeggiLicenza()
+    End Function
 
     Public Function CriptaStringa(ByVal stringa As String) As String
         Crypto.EncryptString(stringa)
