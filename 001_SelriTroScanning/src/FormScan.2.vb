@@ -14,7 +14,17 @@ Partial Public Class FormScan
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
 
     Private Oggimaging As GdPictureImaging
-    Private NomePdfDaSalvare As String
+    ''' <summary>
+    ''' The OCR scan's PDF name is the one AggiungiPdfToElencofile lists.
+    ''' </summary>
+    Private Property NomePdfDaSalvare As String
+        Get
+            Return _outputConversion
+        End Get
+        Set(ByVal value As String)
+            _outputConversion = value
+        End Set
+    End Property
     Private Immaginecorrente As Integer
     Private Dizionariotesseract As TesseractDictionary
     Private Conta_Pass_OCR As Integer
@@ -35,7 +45,7 @@ Partial Public Class FormScan
     ''' Selected items are copied to a separate list first, because removing them while walking
     ''' SelectedIndices would shift the remaining indices.
     ''' </summary>
-    Private Sub Btn_Stacca_Click(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub Btn_Stacca_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemElimina.ItemClick
         Dim NewArrayList As ArrayList
         If Me.ListBoxControlElencofile.SelectedIndex > -1 Then
             NewArrayList = New ArrayList
@@ -54,7 +64,7 @@ Partial Public Class FormScan
     ''' Every resize writes the settings file, but only while AbilitaSalvaSizeFormOrizzontale is
     ''' set.
     ''' </summary>
-    Private Sub FormScan_Resize(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub FormScan_Resize(ByVal e As Object, ByVal o As EventArgs) Handles Me.Resize
         If AbilitaSalvaSizeFormOrizzontale Then
             My.Settings.Sizeorizzontale = Me.Size.Width
             My.Settings.Sizeverticale = Me.Size.Height
@@ -66,14 +76,14 @@ Partial Public Class FormScan
     ''' Like the resize handler, this persists only while its flag is set, and it saves on every
     ''' move.
     ''' </summary>
-    Private Sub SplitContainerControlMain_SplitterMoved(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub SplitContainerControlMain_SplitterMoved(ByVal e As Object, ByVal o As EventArgs) Handles SplitContainerControlMain.SplitterMoved
         If AbilitaSalvaSplitMainSize Then
             My.Settings.SplitterMainPosition = Me.SplitContainerControlMain.SplitterPosition
             My.Settings.Save()
         End If
     End Sub
 
-    Private Sub SplitContainerControlSlave_SplitterMoved(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub SplitContainerControlSlave_SplitterMoved(ByVal e As Object, ByVal o As EventArgs) Handles SplitContainerControlSlave.SplitterMoved
         If AbilitaSalvaSplitSlaveSize Then
             My.Settings.SplitterSlavePosition = Me.SplitContainerControlSlave.SplitterPosition
             My.Settings.Save()
@@ -84,7 +94,7 @@ Partial Public Class FormScan
     ''' Only the path of the first selected item is kept, so a multi-file drag carries a single
     ''' file.
     ''' </summary>
-    Private Sub FileView1_FileViewDragStart(ByVal e As Object, ByVal o As FileViewDragStartEventArgs)
+    Private Sub FileView1_FileViewDragStart(ByVal e As Object, ByVal o As FileViewDragStartEventArgs) Handles Elencofile.FileViewDragStart
         'Verifica estensione file
         NomefileselezionatoDropEnabled = Elencofile.FirstSelectedItem.Path
         If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
@@ -96,7 +106,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub ListBoxControlElencofile_DragDrop(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ListBoxControlElencofile_DragDrop(ByVal e As Object, ByVal o As EventArgs) Handles ListBoxControlElencofile.DragDrop
         Try
             ' Any failure while adding is swallowed, and the list stays as it was.
             If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
@@ -113,7 +123,7 @@ Partial Public Class FormScan
     ''' The split source is the last dragged file, not the list entry just selected. It is cleared
     ''' first, so a non-matching or empty name leaves the split buttons disabled.
     ''' </summary>
-    Private Sub ListBoxControlElencofile_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub ListBoxControlElencofile_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles ListBoxControlElencofile.SelectedIndexChanged
         Me.txtPdfdadividere.Text = ""
         Try
             If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
@@ -129,7 +139,7 @@ Partial Public Class FormScan
         End Try
     End Sub
 
-    Private Sub BtnSu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub BtnSu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemSu.ItemClick
         Dim Sinistra As String
         Dim Destra As String
         ' This needs exactly one selected item that is not already first. After the swap, the
@@ -143,7 +153,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub BtnGiu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub BtnGiu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemSotto.ItemClick
         Dim Sinistra As String
         Dim Destra As String
         ' This mirrors BtnSu_Click. It needs a single selection that is not already last.
@@ -156,7 +166,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub txtPdfdadividere_TextChanged(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub txtPdfdadividere_TextChanged(ByVal e As Object, ByVal o As EventArgs) Handles txtPdfdadividere.TextChanged
         If String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Me.btnDividiPdf.Enabled = False
             Me.btnEscludipdf.Enabled = False
@@ -172,7 +182,7 @@ Partial Public Class FormScan
     ''' The split page is 1-based and starts the second file. With 10 pages and a split at 4, the
     ''' first file gets pages 1-3 (indices 0-2) and the second gets pages 4-10.
     ''' </summary>
-    Private Sub btnDividiPdf_Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub btnDividiPdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnDividiPdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineapartireda As Integer = 0
@@ -213,7 +223,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub btnEstraiPdf_Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub btnEstraiPdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnEstraiPdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineda As Integer = 0
@@ -253,7 +263,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub btnEscludipdf_Click(ByVal e As Object, ByVal o As EventArgs)
+    Private Sub btnEscludipdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnEscludipdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineda As Integer = 0
@@ -293,7 +303,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub BtnSplash_Click(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub BtnSplash_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemInformazioni.ItemClick
         Dim Dlgabout As SplashScreen = New SplashScreen(LanguageLocale, DimensioneCarattereOCR, Tipofontinstallatodanome)
         Dlgabout.ControlBox = True
         Dlgabout.FormBorderStyle = FormBorderStyle.FixedSingle
@@ -311,7 +321,7 @@ Partial Public Class FormScan
         Dlgabout.ShowDialog()
     End Sub
 
-    Private Sub BtnHelp_Click(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub BtnHelp_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemAiuto.ItemClick
         ' Errors from starting the help target are ignored, so a missing target doesn't close the
         ' form.
         Try
@@ -375,7 +385,7 @@ Partial Public Class FormScan
         ' Everything below runs only if the default TWAIN source opens. Otherwise the current
         ' TWAIN state is shown.
         If Oggimaging.TwainOpenDefaultSource(Me.Handle) Then
-            VariabiliscanPdf()
+            VisualizzaImpostazione()
             Pagina_in_Scan_Corrente_Multipagina()
             ' The engine is reinitialised before the pass count is set, so the count applies to
             ' this scan.
@@ -395,7 +405,7 @@ Partial Public Class FormScan
                     Immaginecorrente = Oggimaging.TwainAcquireToGdPictureImage(Me.Handle)
                     If Immaginecorrente <> 0 Then
                         Immaginepresente = True
-                        AdjustImages(Immaginecorrente)
+                        OttimizzaImmagine(Immaginecorrente)
                         Oggimaging.PdfAddGdPictureImageToPdfOCR(Pdfcorrente, Immaginecorrente, Dizionariotesseract, Linguaocr, "")
                         ' Each image is released once it has been added, so a long feeder run
                         ' holds one page at a time.

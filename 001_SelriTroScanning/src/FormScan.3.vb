@@ -16,7 +16,14 @@ Partial Public Class FormScan
     Dim _iImage As Integer
     Dim _iPages As Integer
     Dim _pdfId As Integer
-    Dim _pathPDF As String
+    ''' <summary>
+    ''' The PDF folder is the one AccettaNomeFile keeps from the save dialog.
+    ''' </summary>
+    ReadOnly Property _pathPDF As String
+        Get
+            Return DirectoryTrattosuccessivo
+        End Get
+    End Property
     Dim _AppAziendaInCorso As String
     Dim _BloccaChiusura As Boolean
 

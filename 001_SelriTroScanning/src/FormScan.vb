@@ -168,11 +168,150 @@ Partial Public Class FormScan
     Private DomandaOCR As Boolean
 
     ''' <summary>
-    ''' This starts at the zero member of Dichiarazioni.EnumModuli until assigned.
+    ''' This starts at the zero member of Dichiarazioni.EnumMS until assigned.
     ''' </summary>
-    Private ModuloAttivo As Dichiarazioni.EnumModuli
+    Private ModuloAttivo As Dichiarazioni.EnumMS
 
 #End Region
+#End Region
+
+#Region "caricamento e comandi"
+
+    ''' <summary>
+    ''' One imaging object serves the form under the three names its files use. Size and splitter
+    ''' positions are restored before their handlers may save them.
+    ''' </summary>
+    Private Sub FormScan_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        _GdPicture = New GdPicture.GdPictureImaging
+        _GdPictureImaging = _GdPicture
+        Oggimaging = _GdPicture
+
+        Dichiarazioni.APP_NAME = My.Application.Info.Title
+        Dichiarazioni.APP_VERSION = My.Application.Info.Version.ToString
+        Dichiarazioni.APP_COPYRIGHT = My.Application.Info.Copyright
+        Dichiarazioni.APP_PATH = Application.StartupPath
+        ' La guida è la pagina che accompagna il programma
+        Dichiarazioni.APP_HELP = Path.Combine(Application.StartupPath, "Guida.html")
+
+        Me.Size = New Size(My.Settings.Sizeorizzontale, My.Settings.Sizeverticale)
+        Me.SplitContainerControlMain.SplitterPosition = My.Settings.SplitterMainPosition
+        Me.SplitContainerControlSlave.SplitterPosition = My.Settings.SplitterSlavePosition
+        AbilitaSalvaSizeFormOrizzontale = True
+        AbilitaSalvaSplitMainSize = True
+        AbilitaSalvaSplitSlaveSize = True
+
+        Traduzione()
+
+        ' Una voce per ogni skin, con il nome nel Tag
+        For Each skin As DevExpress.Skins.SkinContainer In DevExpress.Skins.SkinManager.Default.Skins
+            Dim voce As New DevExpress.XtraBars.BarButtonItem
+            voce.Caption = skin.SkinName
+            voce.Name = skin.SkinName
+            voce.Tag = skin.SkinName
+            AddHandler voce.ItemClick, AddressOf Gestionegrafica_ItemClick
+            BarSubItemLookAndFeel.AddItem(voce)
+        Next
+    End Sub
+
+    Private Sub BarButtonItemScanToPdf_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemScanToPdf.ItemClick
+        PdfMultipagina()
+    End Sub
+
+    Private Sub BarButtonItemScantoJpg_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemScantoJpg.ItemClick
+        ImmaginiMultipagina()
+    End Sub
+
+    ''' <summary>
+    ''' Same flow as PdfMultipagina, each page saved as a JPEG named after the chosen name and its
+    ''' page number.
+    ''' </summary>
+    Public Sub ImmaginiMultipagina()
+        If _GdPictureImaging.TwainOpenDefaultSource(Me.Handle) Then
+            VisualizzaImpostazione()
+            _outputConversion = AccettaNomeFile(EnumTipofile.jpeg)
+            If Not String.IsNullOrEmpty(_outputConversion) Then
+                Do
+                    _iImage = _GdPictureImaging.TwainAcquireToGdPictureImage(Me.Handle)
+                    If _iImage <> 0 Then
+                        _iPages += 1
+                        OttimizzaImmagine(_iImage)
+                        _GdPictureImaging.SaveAsJPEG(_iImage, Path.Combine(_pathPDF, _outputConversion & "_" & _iPages & ".jpg"))
+                        _GdPictureImaging.ReleaseGdPictureImage(_iImage)
+                    End If
+                Loop While _GdPictureImaging.TwainGetState() > 5
+            End If
+            _GdPictureImaging.TwainCloseSource()
+        Else
+            MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.ApriTwN), _GdPictureImaging.TwainGetState()))
+        End If
+    End Sub
+
+    Private Sub BarButtonItemImpostaScanner_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemImpostaScanner.ItemClick
+        _GdPictureImaging.TwainSelectSource(Me.Handle)
+    End Sub
+
+    ''' <summary>
+    ''' The scan settings of My.Settings in a property grid: OK saves them, Cancel reloads them.
+    ''' </summary>
+    Private Sub BarButtonItemImpostazioniscanner_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemImpostazioniscanner.ItemClick
+        Using dlgImpostazioni As New Form
+            Dim griglia As New PropertyGrid
+            Dim pulsanti As New FlowLayoutPanel
+            Dim btnOk As New Button
+            Dim btnAnnulla As New Button
+            dlgImpostazioni.Text = BarButtonItemImpostazioniscanner.Caption
+            dlgImpostazioni.ClientSize = New Size(360, 420)
+            griglia.Dock = DockStyle.Fill
+            griglia.SelectedObject = My.Settings
+            btnOk.Text = "OK"
+            btnOk.DialogResult = DialogResult.OK
+            btnAnnulla.Text = "Annulla"
+            btnAnnulla.DialogResult = DialogResult.Cancel
+            pulsanti.Dock = DockStyle.Bottom
+            pulsanti.FlowDirection = FlowDirection.RightToLeft
+            pulsanti.Height = 34
+            pulsanti.Controls.AddRange(New Control() {btnAnnulla, btnOk})
+            dlgImpostazioni.Controls.AddRange(New Control() {griglia, pulsanti})
+            dlgImpostazioni.AcceptButton = btnOk
+            dlgImpostazioni.CancelButton = btnAnnulla
+            If dlgImpostazioni.ShowDialog(Me) = DialogResult.OK Then
+                My.Settings.Save()
+            Else
+                My.Settings.Reload()
+            End If
+        End Using
+    End Sub
+
+    Private Sub BarButtonItemUscita_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemUscita.ItemClick
+        Me.Close()
+    End Sub
+
+    Private Sub BarButtonItemNuovalista_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemNuovalista.ItemClick
+        Me.ListBoxControlElencofile.Items.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' Merges the listed PDFs, in list order, into one PDF named through AccettaNomeFile.
+    ''' </summary>
+    Private Sub BarButtonItemSalva_ItemClick(ByVal sender As Object, ByVal e As DevExpress.XtraBars.ItemClickEventArgs) Handles BarButtonItemSalva.ItemClick
+        If Me.ListBoxControlElencofile.Items.Count = 0 Then Exit Sub
+        Dim NomePdf As String = AccettaNomeFile(EnumTipofile.pdf)
+        If String.IsNullOrEmpty(NomePdf) Then Exit Sub
+        Dim pdfdocumentounito As New PdfSharp.Pdf.PdfDocument
+        For Each NomeFile As Object In Me.ListBoxControlElencofile.Items
+            Dim pdfdocumentorigine As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(NomeFile.ToString, PdfSharp.Pdf.IO.PdfDocumentOpenMode.Import)
+            For Each pagina As PdfSharp.Pdf.PdfPage In pdfdocumentorigine.Pages
+                pdfdocumentounito.AddPage(pagina)
+            Next
+        Next
+        pdfdocumentounito.Save(Path.Combine(_pathPDF, NomePdf & ".pdf"))
+        AggiornaStatus(Path.Combine(_pathPDF, NomePdf & ".pdf"))
+    End Sub
+
+    Private Sub ListBoxControlElencofile_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListBoxControlElencofile.DragEnter, ListBoxControlElencofile.DragOver
+        e.Effect = DragDropEffects.Copy
+    End Sub
+
 #End Region
 
     'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.

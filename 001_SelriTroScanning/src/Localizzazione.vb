@@ -5,8 +5,7 @@ Public Module Localizzazione
 
     ''' <summary>
     ''' Maps a known Italian interface label to its English text. Any label not listed here
-    ''' comes back as an empty string rather than the input, so callers must handle the empty
-    ''' result.
+    ''' comes back as it is.
     ''' </summary>
     Public Function Traduci(ByVal stringa As String) As String
 
@@ -50,8 +49,7 @@ Public Module Localizzazione
                 Return "Surname"
 
 
-            ' English labels map to themselves so that they come back unchanged instead of
-            ' falling through to the empty result.
+            ' English labels map to themselves, as any unknown label does.
             Case "Lot Number"
                 Return "Lot Number"
 
@@ -134,8 +132,8 @@ Public Module Localizzazione
         End Select
 
         ' Reached for unknown labels and for Nothing, since Visual Basic compares Nothing as
-        ' an empty string and no case is empty.
-        Return ""
+        ' an empty string and no case is empty: the label comes back unchanged.
+        Return stringa
     End Function
 
 End Module

@@ -321,7 +321,7 @@ Namespace DevExpress.XtraBars.Ribbon
             Dim schede As New TabControl With {.Dock = DockStyle.Fill}
             For Each pagina As RibbonPage In Pages
                 Dim scheda As New TabPage(pagina.Text) With {.Name = pagina.Name}
-                Dim gruppi As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False}
+                Dim gruppi As New FlowLayoutPanel With {.Dock = DockStyle.Fill, .WrapContents = False, .AutoScroll = True}
                 For Each gruppo As RibbonPageGroup In pagina.Groups
                     gruppi.Controls.Add(gruppo.CreaControllo())
                 Next

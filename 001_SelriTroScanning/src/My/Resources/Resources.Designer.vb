@@ -44,5 +44,302 @@ Namespace My.Resources
                 resourceCulture = value
             End Set
         End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a {0} {1} - {2} {3}.
+        '''</summary>
+        Friend ReadOnly Property FormBase_Fo() As String
+            Get
+                Return ResourceManager.GetString("FormBase_Fo", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Errore di {0}, stato TWAIN: {1}.
+        '''</summary>
+        Friend ReadOnly Property Errore_apertura_scanner_state() As String
+            Get
+                Return ResourceManager.GetString("Errore_apertura_scanner_state", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a apertura dello scanner.
+        '''</summary>
+        Friend ReadOnly Property ApriTwN() As String
+            Get
+                Return ResourceManager.GetString("ApriTwN", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Informazioni.
+        '''</summary>
+        Friend ReadOnly Property Informa() As String
+            Get
+                Return ResourceManager.GetString("Informa", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Scansiona in immagine.
+        '''</summary>
+        Friend ReadOnly Property Scanni() As String
+            Get
+                Return ResourceManager.GetString("Scanni", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Scansiona in pdf.
+        '''</summary>
+        Friend ReadOnly Property Scanni__pdf() As String
+            Get
+                Return ResourceManager.GetString("Scanni__pdf", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Imposta scanner.
+        '''</summary>
+        Friend ReadOnly Property Imposta() As String
+            Get
+                Return ResourceManager.GetString("Imposta", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Guida.
+        '''</summary>
+        Friend ReadOnly Property Ai() As String
+            Get
+                Return ResourceManager.GetString("Ai", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Chiudi.
+        '''</summary>
+        Friend ReadOnly Property Es() As String
+            Get
+                Return ResourceManager.GetString("Es", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Scansione.
+        '''</summary>
+        Friend ReadOnly Property Sc() As String
+            Get
+                Return ResourceManager.GetString("Sc", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Impostazioni.
+        '''</summary>
+        Friend ReadOnly Property IM() As String
+            Get
+                Return ResourceManager.GetString("IM", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Aiuto.
+        '''</summary>
+        Friend ReadOnly Property Ai2() As String
+            Get
+                Return ResourceManager.GetString("Ai2", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Uscita.
+        '''</summary>
+        Friend ReadOnly Property Es2() As String
+            Get
+                Return ResourceManager.GetString("Es2", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Esplora file.
+        '''</summary>
+        Friend ReadOnly Property EsploraFile() As String
+            Get
+                Return ResourceManager.GetString("EsploraFile", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Esplora risorse.
+        '''</summary>
+        Friend ReadOnly Property Esplora_risorse() As String
+            Get
+                Return ResourceManager.GetString("Esplora_risorse", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Elenco file acquisiti.
+        '''</summary>
+        Friend ReadOnly Property Elenco_file_acquisiti() As String
+            Get
+                Return ResourceManager.GetString("Elenco_file_acquisiti", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Pronto.
+        '''</summary>
+        Friend ReadOnly Property Pronto() As String
+            Get
+                Return ResourceManager.GetString("Pronto", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Unisci Pdf.
+        '''</summary>
+        Friend ReadOnly Property UnisciPDF() As String
+            Get
+                Return ResourceManager.GetString("UnisciPDF", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Dividi Pdf.
+        '''</summary>
+        Friend ReadOnly Property DividiPDF() As String
+            Get
+                Return ResourceManager.GetString("DividiPDF", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Nuovo elenco.
+        '''</summary>
+        Friend ReadOnly Property NuovoEle() As String
+            Get
+                Return ResourceManager.GetString("NuovoEle", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Sposta su.
+        '''</summary>
+        Friend ReadOnly Property SposXplus() As String
+            Get
+                Return ResourceManager.GetString("SposXplus", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Sposta giù.
+        '''</summary>
+        Friend ReadOnly Property SposXDown() As String
+            Get
+                Return ResourceManager.GetString("SposXDown", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Cancella.
+        '''</summary>
+        Friend ReadOnly Property Canella() As String
+            Get
+                Return ResourceManager.GetString("Canella", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Salva pdf.
+        '''</summary>
+        Friend ReadOnly Property Salvapdf() As String
+            Get
+                Return ResourceManager.GetString("Salvapdf", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Dividi pdf.
+        '''</summary>
+        Friend ReadOnly Property Divipdf() As String
+            Get
+                Return ResourceManager.GetString("Divipdf", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Estrai.
+        '''</summary>
+        Friend ReadOnly Property Estrai() As String
+            Get
+                Return ResourceManager.GetString("Estrai", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Escludi.
+        '''</summary>
+        Friend ReadOnly Property Escludi() As String
+            Get
+                Return ResourceManager.GetString("Escludi", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Dividi il file dalla pagina.
+        '''</summary>
+        Friend ReadOnly Property Divid() As String
+            Get
+                Return ResourceManager.GetString("Divid", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Estrai il file dalla pagina numero.
+        '''</summary>
+        Friend ReadOnly Property Estrai_il_file_dalla_pagina_numero() As String
+            Get
+                Return ResourceManager.GetString("Estrai_il_file_dalla_pagina_numero", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Escludi il file dalla pagina numero alla pagina numero compresa.
+        '''</summary>
+        Friend ReadOnly Property Escludi_il_file_dalla_pagina_numero_alla_pagina_numero_compresa() As String
+            Get
+                Return ResourceManager.GetString("Escludi_il_file_dalla_pagina_numero_alla_pagina_numero_compresa", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a inclusa.
+        '''</summary>
+        Friend ReadOnly Property inclusa() As String
+            Get
+                Return ResourceManager.GetString("inclusa", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a alla.
+        '''</summary>
+        Friend ReadOnly Property alla() As String
+            Get
+                Return ResourceManager.GetString("alla", resourceCulture)
+            End Get
+        End Property
+        
+        '''<summary>
+        '''  Cerca una stringa localizzata simile a Salva il file PDF.
+        '''</summary>
+        Friend ReadOnly Property Salva_il_file_PDF() As String
+            Get
+                Return ResourceManager.GetString("Salva_il_file_PDF", resourceCulture)
+            End Get
+        End Property
     End Module
 End Namespace
