@@ -107,7 +107,8 @@ Public Class FullTextSearchCriteriaBuilder
 
         End If
 
-        stl_array = Split(ste, ";")
+        ' The end-of-quote mark is only for the loop above: it is not part of a word.
+        stl_array = Split(Replace(ste, "¬", ""), ";")
 
         Return stl_array
     End Function
