@@ -186,12 +186,14 @@ Partial Public Class FormScan
         _GdPictureImaging = _GdPicture
         Oggimaging = _GdPicture
 
-        Dichiarazioni.APP_NAME = My.Application.Info.Title
-        Dichiarazioni.APP_VERSION = My.Application.Info.Version.ToString
-        Dichiarazioni.APP_COPYRIGHT = My.Application.Info.Copyright
-        Dichiarazioni.APP_PATH = Application.StartupPath
+        ' Nome, versione e copyright sono quelli dell'assembly del programma
+        Dim informazioni As New Microsoft.VisualBasic.ApplicationServices.AssemblyInfo(GetType(FormScan).Assembly)
+        Dichiarazioni.APP_NAME = informazioni.Title
+        Dichiarazioni.APP_VERSION = informazioni.Version.ToString
+        Dichiarazioni.APP_COPYRIGHT = informazioni.Copyright
+        Dichiarazioni.APP_PATH = Path.GetDirectoryName(GetType(FormScan).Assembly.Location)
         ' La guida è la pagina che accompagna il programma
-        Dichiarazioni.APP_HELP = Path.Combine(Application.StartupPath, "Guida.html")
+        Dichiarazioni.APP_HELP = Path.Combine(Dichiarazioni.APP_PATH, "Guida.html")
 
         Me.Size = New Size(My.Settings.Sizeorizzontale, My.Settings.Sizeverticale)
         Me.SplitContainerControlMain.SplitterPosition = My.Settings.SplitterMainPosition

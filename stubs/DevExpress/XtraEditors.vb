@@ -296,7 +296,10 @@ Namespace DevExpress.XtraEditors
         End Sub
     End Class
 
-    ''' <summary>A list box that allows selecting several items.</summary>
+    ''' <summary>
+    ''' A list box that allows selecting several items; replacing an item keeps its selection, and
+    ''' setting SelectedIndex selects that item alone.
+    ''' </summary>
     Public Class ListBoxControl
         Inherits ListBox
         Implements ISupportInitialize
@@ -304,10 +307,46 @@ Namespace DevExpress.XtraEditors
             SelectionMode = System.Windows.Forms.SelectionMode.MultiExtended
             IntegralHeight = False
         End Sub
+        Protected Overrides Function CreateItemCollection() As ObjectCollection
+            Return New ListBoxItemCollection(Me)
+        End Function
+        Public Shadows Property SelectedIndex As Integer
+            Get
+                Return MyBase.SelectedIndex
+            End Get
+            Set(ByVal value As Integer)
+                ClearSelected()
+                If value >= 0 Then SetSelected(value, True)
+            End Set
+        End Property
+        Public Shadows ReadOnly Property Items As ListBoxItemCollection
+            Get
+                Return CType(MyBase.Items, ListBoxItemCollection)
+            End Get
+        End Property
         Public Sub BeginInit() Implements ISupportInitialize.BeginInit
         End Sub
         Public Sub EndInit() Implements ISupportInitialize.EndInit
         End Sub
+    End Class
+
+    Public Class ListBoxItemCollection
+        Inherits ListBox.ObjectCollection
+        Private ReadOnly _lista As ListBox
+        Public Sub New(ByVal lista As ListBox)
+            MyBase.New(lista)
+            _lista = lista
+        End Sub
+        Default Public Shadows Property Item(ByVal index As Integer) As Object
+            Get
+                Return MyBase.Item(index)
+            End Get
+            Set(ByVal value As Object)
+                Dim selezionato As Boolean = _lista.GetSelected(index)
+                MyBase.Item(index) = value
+                If selezionato Then _lista.SetSelected(index, True)
+            End Set
+        End Property
     End Class
 
     Public Class SplitGroupPanel
