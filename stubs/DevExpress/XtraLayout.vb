@@ -284,8 +284,8 @@ Namespace DevExpress.XtraLayout.Customization.Controls
     Public Class ButtonsPanel
         Inherits FlowLayoutPanel
         Private _proprietario As LayoutControl
-        Public ReadOnly Property LoadButton As New Button With {.Text = "Load Layout", .AutoSize = True}
-        Public ReadOnly Property SaveButton As New Button With {.Text = "Save Layout", .AutoSize = True}
+        Private ReadOnly LoadButton As New Button With {.Text = "Load Layout", .AutoSize = True}
+        Private ReadOnly SaveButton As New Button With {.Text = "Save Layout", .AutoSize = True}
 
         Public Sub New()
             Controls.Add(LoadButton)

@@ -46,7 +46,12 @@ Public Module Interfaccia
                                    visto.Titolo = finestra.Text
                                    Dim campo As FieldInfo = finestra.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
                                    If campo IsNot Nothing Then visto.Testo = CStr(campo.GetValue(finestra))
-                                   azione(finestra)
+                                   Try
+                                       azione(finestra)
+                                   Catch ex As Exception
+                                       ' A dialog the test cannot answer is closed, so the test fails instead of waiting.
+                                       finestra.Close()
+                                   End Try
                                End Sub
         timer.Start()
         Return visto
@@ -69,6 +74,11 @@ Public Module Interfaccia
         Next
         Return elenco
     End Function
+
+    ''' <summary>Raises a control's event as its own input would, through its protected On… method.</summary>
+    Public Sub Solleva(ByVal controllo As Control, ByVal metodo As String, ByVal argomento As EventArgs)
+        controllo.GetType.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {argomento.GetType}, Nothing).Invoke(controllo, {argomento})
+    End Sub
 
     ''' <summary>Lets the window's thread handle what is queued for a moment.</summary>
     Public Sub Attendi(Optional ByVal millisecondi As Integer = 200)

@@ -21,7 +21,7 @@ Public Class ElenchiPdfTests
                                    modulo.Elencofile.Items(0).Selected = True
                                    Dim avvio As [Delegate] = CType(Supporto.Campo(modulo.Elencofile, "FileViewDragStartEvent"), [Delegate])
                                    avvio.DynamicInvoke(modulo.Elencofile, New FileViewDragStartEventArgs)
-                                   Supporto.Solleva(modulo.ListBoxControlElencofile, "OnDragDrop", New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
+                                   Interfaccia.Solleva(modulo.ListBoxControlElencofile, "OnDragDrop", New DragEventArgs(Nothing, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
                                    Assert.Equal(0, modulo.ListBoxControlElencofile.Items.Count)
                                    modulo.Close()
                                End Sub)

@@ -48,8 +48,4 @@ Public Module Supporto
         Return oggetto.GetType.GetField(nome, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(oggetto)
     End Function
 
-    Public Sub Solleva(ByVal controllo As Control, ByVal metodo As String, ByVal argomento As EventArgs)
-        controllo.GetType.GetMethod(metodo, BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, {argomento.GetType}, Nothing).Invoke(controllo, {argomento})
-    End Sub
-
 End Module
