@@ -249,9 +249,9 @@ Namespace DevExpress.XtraBars.Ribbon
         End Property
 
         Friend Function CreaControllo() As Control
-            Dim riquadro As New GroupBox With {.Name = Name, .Text = Text, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink}
             Dim riga As FlowLayoutPanel = BarItem.Riga(ItemLinks)
             riga.Location = New Point(4, 16)
+            Dim riquadro As New GroupBox With {.Name = Name, .Text = Text, .AutoSize = True, .AutoSizeMode = AutoSizeMode.GrowAndShrink, .MaximumSize = New Size(0, 58)}
             riquadro.Controls.Add(riga)
             AddHandler Cambiato, Sub() riquadro.Text = Text
             Return riquadro
