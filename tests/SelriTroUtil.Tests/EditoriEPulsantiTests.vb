@@ -130,7 +130,7 @@ Public Class EditoriEPulsantiTests
 
     <Fact>
     Public Sub StampantiDiQuestaMacchina()
-        For Each comando As String In {"pgrep -x cupsd >/dev/null || cupsd; sleep 1", "lpadmin -p SelriTro_Uno -E -v file:///dev/null", "lpadmin -p SelriTro_Due -E -v file:///dev/null"}
+        For Each comando As String In {"cupsd 2>/dev/null; sleep 1", "lpadmin -p SelriTro_Uno -E -v file:///dev/null", "lpadmin -p SelriTro_Due -E -v file:///dev/null"}
             Using p As Process = Process.Start(New ProcessStartInfo("/bin/sh", "-c """ & comando & """") With {.UseShellExecute = False})
                 p.WaitForExit()
             End Using
