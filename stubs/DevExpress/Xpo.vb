@@ -206,7 +206,6 @@ Namespace DevExpress.Xpo
     End Class
 
     Public Class Session
-        Implements IDisposable
         Private _dataLayer As IDataLayer
         Friend ReadOnly Caricati As New Dictionary(Of String, XPBaseObject)
 
@@ -214,19 +213,9 @@ Namespace DevExpress.Xpo
             _dataLayer = XpoDefault.DataLayer
         End Sub
 
-        Public Sub New(ByVal layer As IDataLayer)
-            _dataLayer = layer
-        End Sub
-
         Public Shared ReadOnly Property DefaultSession As Session
             Get
                 Return XpoDefault.Session
-            End Get
-        End Property
-
-        Public ReadOnly Property DataLayer As IDataLayer
-            Get
-                Return _dataLayer
             End Get
         End Property
 
@@ -281,7 +270,6 @@ Namespace DevExpress.Xpo
             If tabella.TryGetValue(obj.OidInterno, riga) AndAlso riga.Versione <> obj.VersioneCaricata Then Throw New LockingException()
             tabella.Remove(obj.OidInterno)
             Caricati.Remove(Chiave(obj.GetType, obj.OidInterno))
-            obj.IsDeleted = True
         End Sub
 
         Friend Shared Function Chiave(ByVal tipo As Type, ByVal oid As Integer) As String
@@ -371,14 +359,6 @@ Namespace DevExpress.Xpo
             Return Nothing
         End Function
 
-        Public Function FindObject(Of T)(ByVal criteria As CriteriaOperator) As T
-            Return CType(FindObject(GetType(T), criteria), T)
-        End Function
-
-        Public Function GetObjectByKey(Of T)(ByVal key As Object) As T
-            Return CType(CObj(Carica(GetType(T), CInt(key))), T)
-        End Function
-
         ''' <summary>The stored objects whose references point at theObject.</summary>
         Public Function CollectReferencingObjects(ByVal theObject As Object) As ICollection
             Dim elenco As New List(Of Object)
@@ -391,10 +371,6 @@ Namespace DevExpress.Xpo
             Next
             Return elenco
         End Function
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            Caricati.Clear()
-        End Sub
     End Class
 
     Friend Class Riferimento
@@ -413,10 +389,6 @@ Namespace DevExpress.Xpo
 
         Public Sub New()
             MyBase.New()
-        End Sub
-
-        Public Sub New(ByVal layer As IDataLayer)
-            MyBase.New(layer)
         End Sub
 
         Friend Overrides Sub SalvaOggetto(ByVal obj As XPBaseObject)
@@ -456,7 +428,6 @@ Namespace DevExpress.Xpo
                 Dim riga As Riga = Nothing
                 If Memoria.Tabella(obj.GetType).TryGetValue(obj.OidInterno, riga) Then
                     Riempi(obj, riga)
-                    obj.IsDeleted = False
                 End If
             Next
             _daSalvare.Clear()
@@ -476,13 +447,6 @@ Namespace DevExpress.Xpo
             If Not InCaricamento Then AfterConstruction()
         End Sub
 
-        Public ReadOnly Property Session As Session
-            Get
-                Return _session
-            End Get
-        End Property
-
-        <Browsable(False)> Public Property IsDeleted As Boolean
 
         Public Overridable Sub AfterConstruction()
         End Sub
@@ -556,8 +520,6 @@ Namespace DevExpress.Xpo
             Reload()
         End Sub
 
-        Public Property Criteria As CriteriaOperator
-
         Default Public ReadOnly Property Item(ByVal index As Integer) As Object
             Get
                 Return InnerList(index)
@@ -568,12 +530,8 @@ Namespace DevExpress.Xpo
         Public Sub Reload()
             InnerList.Clear()
             For Each obj As XPBaseObject In _session.Oggetti(_tipo)
-                If (_filtro Is Nothing OrElse _filtro(obj)) AndAlso Session.Valuta(obj, Criteria) Then InnerList.Add(obj)
+                If _filtro Is Nothing OrElse _filtro(obj) Then InnerList.Add(obj)
             Next
-        End Sub
-
-        Public Sub Add(ByVal obj As Object)
-            InnerList.Add(obj)
         End Sub
     End Class
 

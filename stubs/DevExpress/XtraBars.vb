@@ -57,7 +57,6 @@ Namespace DevExpress.XtraBars
         Public Property RibbonStyle As Ribbon.RibbonItemStyles
         Public Property LargeWidth As Integer
         Public Property Visibility As BarItemVisibility
-        Public Property Enabled As Boolean = True
         Public Event ItemClick As ItemClickEventHandler
         Friend Event Cambiato As EventHandler
 
@@ -77,7 +76,7 @@ Namespace DevExpress.XtraBars
 
         ''' <summary>The control that shows this item: a button, or a text for a static item.</summary>
         Friend Overridable Function CreaControllo() As Control
-            Dim pulsante As New Button With {.Name = Name, .Text = Caption, .AutoSize = True, .Enabled = Enabled}
+            Dim pulsante As New Button With {.Name = Name, .Text = Caption, .AutoSize = True}
             AddHandler pulsante.Click, Sub() PerformClick()
             AddHandler Cambiato, Sub() pulsante.Text = Caption
             Return pulsante

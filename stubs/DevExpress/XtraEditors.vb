@@ -44,8 +44,6 @@ Namespace DevExpress.XtraEditors.Controls
     Public Class LookUpColumnInfo
         Public Property FieldName As String
         Public Property Caption As String
-        Public Sub New()
-        End Sub
         Public Sub New(ByVal fieldName As String, ByVal caption As String)
             Me.FieldName = fieldName
             Me.Caption = caption
@@ -105,8 +103,6 @@ Namespace DevExpress.XtraEditors.Repository
         Inherits RepositoryItemTextEdit
         Public ReadOnly Property Columns As New LookUpColumnInfoCollection
         Public Property DataSource As Object
-        Public Property DisplayMember As String
-        Public Property ValueMember As String
     End Class
 
     Public Class RepositoryItemPictureEdit
@@ -224,14 +220,6 @@ Namespace DevExpress.XtraEditors
             End Get
         End Property
         Public Property MenuManager As Object
-        Public Property EditValue As Object
-            Get
-                Return Text
-            End Get
-            Set(ByVal value As Object)
-                Text = If(value Is Nothing, "", value.ToString)
-            End Set
-        End Property
         Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
             If _properties.Mask.MaskType = Mask.MaskType.Numeric AndAlso _properties.Mask.EditMask = "n0" AndAlso Not Char.IsDigit(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
                 e.Handled = True
@@ -432,22 +420,16 @@ Namespace DevExpress.XtraEditors
         Public Shared Function Show(ByVal text As String, ByVal caption As String, ByVal buttons As MessageBoxButtons) As DialogResult
             Return MessageBox.Show(text, caption, buttons)
         End Function
-        Public Shared Function Show(ByVal text As String) As DialogResult
-            Return MessageBox.Show(text)
-        End Function
     End Class
 
     Public Class NavigatorButton
         Public Property Enabled As Boolean = True
         Public Property Hint As String = ""
-        Public Property Visible As Boolean = True
     End Class
 
     Public Class NavigatorCustomButton
         Inherits NavigatorButton
         Public Property Tag As Object
-        Public Sub New()
-        End Sub
         Public Sub New(ByVal tag As Object)
             Me.Tag = tag
         End Sub
@@ -493,7 +475,6 @@ Namespace DevExpress.XtraEditors
 
     Public Class ControlNavigator
         Inherits NavigatorBase
-        Public Property NavigatableControl As Control
     End Class
 
 End Namespace

@@ -81,7 +81,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Public Property ColumnAutoWidth As Boolean = True
         Public Property NewItemRowPosition As NewItemRowPosition
         Public Property ShowAutoFilterRow As Boolean
-        Public Property ShowGroupPanel As Boolean = True
     End Class
 
     Public Class GridOptionsBehavior
@@ -114,18 +113,8 @@ Namespace DevExpress.XtraGrid
 End Namespace
 
 Namespace DevExpress.XtraScheduler
-    Public Class SchedulerOptionsView
-        Public Property ShowOnlyResourceAppointments As Boolean
-    End Class
-
-    Public Class SchedulerOptionsBehavior
-        Public Property ShowRemindersForm As Boolean = True
-    End Class
-
     Public Class SchedulerControl
         Inherits MonthCalendar
-        Public ReadOnly Property OptionsView As New SchedulerOptionsView
-        Public ReadOnly Property OptionsBehavior As New SchedulerOptionsBehavior
         Public ReadOnly Property OptionsLayout As New DevExpress.Utils.OptionsLayoutBase
 
         Public Sub SaveLayoutToXml(ByVal xmlFile As String)

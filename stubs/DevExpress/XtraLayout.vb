@@ -111,11 +111,6 @@ Namespace DevExpress.XtraLayout
                 Return Items(index)
             End Get
         End Property
-        Public Function AddItem() As LayoutControlItem
-            Dim nuovo As New LayoutControlItem
-            Items.Add(nuovo)
-            Return nuovo
-        End Function
         Friend Sub Collega(ByVal item As BaseLayoutItem)
             If Proprietario IsNot Nothing Then Proprietario.Collega(item)
         End Sub

@@ -10,7 +10,6 @@ Namespace LogicNP.FileViewControl
 
     Public Class FileViewDragStartEventArgs
         Inherits EventArgs
-        Public Property Cancel As Boolean
     End Class
 
     Public Delegate Sub FileViewDragStartEventHandler(ByVal sender As Object, ByVal e As FileViewDragStartEventArgs)
@@ -70,7 +69,7 @@ Namespace LogicNP.FileViewControl
             MyBase.OnItemDrag(e)
             Dim argomenti As New FileViewDragStartEventArgs
             RaiseEvent FileViewDragStart(Me, argomenti)
-            If argomenti.Cancel OrElse SelectedItems.Count = 0 Then Return
+            If SelectedItems.Count = 0 Then Return
             Dim percorsi As String() = SelectedItems.Cast(Of ListViewItem).Select(Function(v) CStr(v.Tag)).ToArray
             DoDragDrop(New DataObject(DataFormats.FileDrop, percorsi), DragDropEffects.Copy)
         End Sub
