@@ -226,12 +226,6 @@ Namespace DevExpress.Xpo
             End Get
         End Property
 
-        Friend Overridable ReadOnly Property Differisce As Boolean
-            Get
-                Return False
-            End Get
-        End Property
-
         ''' <summary>A plain session writes at once; a unit of work waits for its commit.</summary>
         Friend Overridable Sub SalvaOggetto(ByVal obj As XPBaseObject)
             Scrivi(obj)
@@ -573,11 +567,6 @@ Namespace DevExpress.Xpo.Metadata
         Friend Sub New(ByVal proprieta As PropertyInfo)
             _proprieta = proprieta
         End Sub
-        Public ReadOnly Property Name As String
-            Get
-                Return _proprieta.Name
-            End Get
-        End Property
         Public ReadOnly Property IsAssociationList As Boolean
             Get
                 Return GetType(IList).IsAssignableFrom(_proprieta.PropertyType) AndAlso Attribute.IsDefined(_proprieta, GetType(AssociationAttribute))

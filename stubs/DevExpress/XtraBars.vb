@@ -34,10 +34,8 @@ Namespace DevExpress.XtraBars
     Public Class ItemClickEventArgs
         Inherits EventArgs
         Public ReadOnly Property Item As BarItem
-        Public ReadOnly Property Link As Object
-        Public Sub New(ByVal item As BarItem, ByVal link As Object)
+        Public Sub New(ByVal item As BarItem)
             Me.Item = item
-            Me.Link = link
         End Sub
     End Class
 
@@ -71,7 +69,7 @@ Namespace DevExpress.XtraBars
         End Property
 
         Public Sub PerformClick()
-            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me, Nothing))
+            RaiseEvent ItemClick(Me, New ItemClickEventArgs(Me))
         End Sub
 
         ''' <summary>The control that shows this item: a button, or a text for a static item.</summary>
