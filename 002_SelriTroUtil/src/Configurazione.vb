@@ -117,7 +117,7 @@ Public Class Configurazione
 
                     ' A text node is paired with the most recently read element name.
                     If readText Then
-                        If Not APP_LanguageItems.ContainsKey(nomeitem) Then
+                        If Not APP_LanguageItems.ContainsKey(UCase(nomeitem)) Then
                             ' Keys are stored uppercased.
                             APP_LanguageItems.Add(UCase(nomeitem), descrizioneitem)
                             readText = False

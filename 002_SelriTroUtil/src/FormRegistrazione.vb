@@ -165,7 +165,7 @@ Public Class FormRegistrazione
 
     End Sub
 
-    Private Sub Campi_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTelefono.TextChanged, txtCountry.TextChanged, txtIndirizzo.TextChanged, txtCitta.TextChanged, txtPiva.TextChanged, txtCompany.TextChanged, txtFax.TextChanged, txtFax.TextChanged
+    Private Sub Campi_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtTelefono.TextChanged, txtCountry.TextChanged, txtIndirizzo.TextChanged, txtCitta.TextChanged, txtPiva.TextChanged, txtCompany.TextChanged, txtFax.TextChanged, txtEmail.TextChanged
 
         If txtCompany.Text <> "" And txtIndirizzo.Text <> "" And txtCitta.Text <> "" And txtCountry.Text <> "" And txtPiva.Text <> "" And txtEmail.Text <> "" And txtFax.Text <> "" And txtTelefono.Text <> "" Then
 
@@ -175,7 +175,7 @@ Public Class FormRegistrazione
 
     End Sub
 
-    Private Sub Form_Closing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub Form_Closing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
         APP_USCITA = True
 

@@ -127,7 +127,7 @@ Public Module Validazione
     <System.Diagnostics.DebuggerStepThrough()> _
     Public Function ValidaIsdatePresent(ByVal textBox As Date) As Boolean
 
-        If textBox < "01/01/1753" And textBox > "31/12/9000" Then
+        If textBox > "01/01/1753" And textBox < "31/12/9000" Then
             Return True
         End If
 

@@ -19,6 +19,10 @@ Public Module Esempio
         Dichiarazioni.APP_LanguageItems = New Dictionary(Of String, String)
         Dichiarazioni.APP_LanguageItems.Add("BTNOK", "Chiudi")
         Dichiarazioni.APP_LanguageItems.Add("LABELDLGINFORMAZIONI", "Informazioni")
+        Dichiarazioni.APP_LanguageItems.Add("CLIENTEBUILD", "Build:")
+        Dichiarazioni.APP_LanguageItems.Add("CLIENTECOPYRIGHT", "Diritti:")
+        Dichiarazioni.APP_LanguageItems.Add("CLIENTEAUTORE", "Autore:")
+        Dichiarazioni.APP_LanguageItems.Add("CLIENTEFAX", "Fax:")
         Dichiarazioni.APP_CONFIGURAZIONE = New Configurazione With {.Company = "Ditta Esempio Srl", .Citta = "Milano", .Usaformpersonalizzate = True}
 
         Dim finestra As New Form With {.Text = Dichiarazioni.APP_NAME, .ClientSize = New Size(420, 200)}

@@ -22,6 +22,17 @@ Public Class ConfigurazioneTests
         Assert.Equal("9358", FunzioniComuni.Returnlingua(Path.Combine(Path.GetTempPath(), "manca.xml")))
         Dichiarazioni.APP_LanguageItems = Nothing
         Assert.Equal("Nuovo", Traduzione.Rl("Nuovo"))
+
+        percorso = FileLingua("<Italiano><Nuovo>Nuovo record</Nuovo><Nuovo>Altro</Nuovo><btnOk>Chiudi</btnOk></Italiano>")
+        Dichiarazioni.APP_LanguageItems = New Dictionary(Of String, String)
+        Interfaccia.SuThreadUi(Sub()
+                                   Dim messaggio As Interfaccia.Dialogo = Interfaccia.Premi("OK")
+                                   Configurazione.LoadLanguageItems(percorso)
+                                   Assert.StartsWith("Nuovo Item Trovato due Volte", messaggio.Testo)
+                               End Sub)
+        Assert.Equal("Nuovo record", Traduzione.Rl("Nuovo"))
+        Assert.Equal("Chiudi", Traduzione.Rl("btnOk"))
+        Dichiarazioni.APP_LanguageItems = Nothing
     End Sub
 
     <Fact>

@@ -86,16 +86,24 @@ Public Class DialoghiTests
                                    Interfaccia.Solleva(modulo.btnInfo, "OnDoubleClick", EventArgs.Empty)
                                    Assert.Equal("Dettaglio licenza", dettaglio.Testo)
                                    modulo.txtCompany.Text = "Nuova Ditta Spa"
+                                   modulo.txtEmail.Text = ""
+                                   modulo.btnRegistrazione.Enabled = False
+                                   modulo.txtEmail.Text = "info@ditta.it"
+                                   Assert.True(modulo.btnRegistrazione.Enabled)
+                                   Dichiarazioni.APP_USCITA = False
                                    Interfaccia.Premi("Yes")
                                    modulo.btnRegistrazione.PerformClick()
                                    Assert.True(modulo.IsDisposed)
+                                   Assert.True(Dichiarazioni.APP_USCITA)
                                    Assert.Equal("Nuova Ditta Spa", Dichiarazioni.APP_CONFIGURAZIONE.Company)
 
                                    Dim dimostrativa As New FormRegistrazione
                                    dimostrativa.Show()
                                    dimostrativa.txtCitta.Text = "Torino"
+                                   Dichiarazioni.APP_USCITA = False
                                    dimostrativa.btnDimostrativo.PerformClick()
                                    Assert.True(dimostrativa.IsDisposed)
+                                   Assert.True(Dichiarazioni.APP_USCITA)
                                    Assert.Equal("Torino", Dichiarazioni.APP_CONFIGURAZIONE.Citta)
                                End Sub)
     End Sub

@@ -26,6 +26,8 @@ Public Class ValidazioneTests
     Public Sub DateConfrontateConInizioEFine()
         Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1), "data"))
         Assert.False(Validazione.ValidaIsdatePresent(New Date(900, 1, 1), "data"))
+        Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1)))
+        Assert.False(Validazione.ValidaIsdatePresent(New Date(1700, 1, 1)))
         Assert.True(Validazione.ValidaDataMinMinoreDatafin(New Date(2024, 1, 1), New Date(2024, 1, 1)))
         Assert.False(Validazione.ValidaDataMinMinoreDatafin(Date.MinValue, New Date(2024, 1, 1)))
         Assert.False(Validazione.ValidaDataMinMinoreDatafinSepresente(New Date(2024, 1, 1), New Date(2024, 1, 1)))
