@@ -4,11 +4,7 @@
 Public Class FormAttendere
     Inherits DevExpress.XtraEditors.XtraForm
 
-    Protected ReadOnly lblMessaggio As New System.Windows.Forms.Label
-
-    Public Sub New()
-        Me.New("")
-    End Sub
+    Private ReadOnly lblMessaggio As New System.Windows.Forms.Label
 
     Public Sub New(ByVal messaggio As String)
         Me.FormBorderStyle = FormBorderStyle.FixedToolWindow

@@ -108,7 +108,6 @@ Namespace DevExpress.XtraGrid
     Public Class GridControl
         Inherits DataGridView
         Public ReadOnly Property RepositoryItems As New DevExpress.XtraEditors.Repository.RepositoryItemCollection
-        Public Property MainView As DevExpress.XtraGrid.Views.Grid.GridView
     End Class
 End Namespace
 

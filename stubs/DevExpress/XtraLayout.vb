@@ -188,12 +188,6 @@ Namespace DevExpress.XtraLayout
             _tipoPersonalizzazione = customizationFormType
         End Sub
 
-        Public ReadOnly Property CustomizationFormType As Type
-            Get
-                Return _tipoPersonalizzazione
-            End Get
-        End Property
-
         ''' <summary>Opens the registered customization form for this layout.</summary>
         Public Sub ShowCustomizationForm()
             Dim modulo As CustomizationForm = CType(Activator.CreateInstance(_tipoPersonalizzazione), CustomizationForm)
