@@ -120,15 +120,15 @@ Partial Public Class FormScan
     End Sub
 
     ''' <summary>
-    ''' The split source is the last dragged file, not the list entry just selected. It is cleared
-    ''' first, so a non-matching or empty name leaves the split buttons disabled.
+    ''' The split source is the list entry just selected. It is cleared first, so a non-matching
+    ''' or empty name leaves the split buttons disabled.
     ''' </summary>
     Private Sub ListBoxControlElencofile_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles ListBoxControlElencofile.SelectedIndexChanged
         Me.txtPdfdadividere.Text = ""
         Try
-            If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
-                If Strings.Right(NomefileselezionatoDropEnabled, 3) = Stringhe.Leggi(8510) Then
-                    Me.txtPdfdadividere.Text = NomefileselezionatoDropEnabled
+            If Not String.IsNullOrEmpty(CStr(Me.ListBoxControlElencofile.SelectedItem)) Then
+                If Strings.Right(CStr(Me.ListBoxControlElencofile.SelectedItem), 3) = Stringhe.Leggi(8510) Then
+                    Me.txtPdfdadividere.Text = CStr(Me.ListBoxControlElencofile.SelectedItem)
                     Dim pdfdocumentstreamoutput As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(Me.txtPdfdadividere.Text, PdfDocumentOpenMode.Import)
                     PagineTotali = pdfdocumentstreamoutput.PageCount
                 End If

@@ -62,8 +62,9 @@ Partial Public Class FormScan
                 If _BloccaChiusura Then
                     AggiungiPdfToElencofile()
                 End If
-                _GdPictureImaging.TwainCloseSource()
             End If
+            ' The source is closed on every path after opening, including when no name was given.
+            _GdPictureImaging.TwainCloseSource()
         Else
             ' The current TWAIN state is shown alongside the error to show how far the open got.
             MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.ApriTwN), _GdPictureImaging.TwainGetState()))
@@ -109,8 +110,8 @@ Partial Public Class FormScan
         _pdfId = 0
         _GdPictureImaging.TwainSetAutoFeed(True)
         _GdPictureImaging.TwainSetAutoScan(True)
-        ' The setting goes straight to HideUI, so a value of True hides the driver's own dialog.
-        _GdPictureImaging.TwainSetHideUI(My.Settings.mostrainterfacciascanner)
+        ' The setting asks to show the driver's own dialog, so HideUI takes its opposite.
+        _GdPictureImaging.TwainSetHideUI(Not My.Settings.mostrainterfacciascanner)
         _GdPictureImaging.TwainSetIndicators(True)
 
         ' The stored brightness is only applied when automatic brightness is off.

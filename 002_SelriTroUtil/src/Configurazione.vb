@@ -83,20 +83,24 @@ Public Class Configurazione
         Public Shared Function LoadFromFile(ByVal strFile As String) As Configurazione
 
             Dim fs As New FileStream(strFile, FileMode.Open)
-            Dim serializer As New XmlSerializer(GetType(Configurazione))
-            ' XmlSerializer builds the object with the parameterless constructor. Elements missing
-            ' from the file keep their initial values, such as Language "Italiano" and
-            ' Verificautenti True.
-            Dim _cfg As Configurazione = CType(serializer.Deserialize(fs), Configurazione)
-            fs.Close()
-            Return _cfg
+            Try
+                Dim serializer As New XmlSerializer(GetType(Configurazione))
+                ' XmlSerializer builds the object with the parameterless constructor. Elements missing
+                ' from the file keep their initial values, such as Language "Italiano" and
+                ' Verificautenti True.
+                Dim _cfg As Configurazione = CType(serializer.Deserialize(fs), Configurazione)
+                Return _cfg
+            Finally
+                fs.Close()
+            End Try
         End Function
 
         Public Shared Sub LoadLanguageItems(ByVal strFile As String)
             Dim nomeitem As String = ""
             Dim descrizioneitem As String = ""
+            Dim reader As XmlTextReader = Nothing
             Try
-                Dim reader As XmlTextReader = New XmlTextReader(strFile)
+                reader = New XmlTextReader(strFile)
                 ' The first element is the root and is skipped. Each later element's name becomes
                 ' the key for the next text node.
                 Dim isNome As Boolean = False
@@ -130,6 +134,7 @@ Public Class Configurazione
                 Loop
                 reader.Close()
             Catch ex As Exception
+                If reader IsNot Nothing Then reader.Close()
                 ' Any error ends reading, so items after the failing point are not loaded.
                 MsgBox(nomeitem & " Item : " & descrizioneitem & ex.ToString)
             End Try

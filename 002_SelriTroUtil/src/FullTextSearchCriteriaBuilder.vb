@@ -70,7 +70,7 @@ Public Class FullTextSearchCriteriaBuilder
 
         bNeedConv = False
 
-        For i = 1 To Len(Trim(SearchString))
+        For i = 1 To Len(SearchString)
 
             If Mid(SearchString, i, 1) = Chr(34) Or Mid(SearchString, i, 1) = Chr(39) Then
                 If bNeedConv = True Then
@@ -79,7 +79,7 @@ Public Class FullTextSearchCriteriaBuilder
                 Else
                     bNeedConv = True
                     If Right(ste, 1) = "¬" Then
-                    ElseIf Len(ste) > 1 Then
+                    ElseIf Len(ste) > 0 And Right(ste, 1) <> ";" Then
                         ste += ";"
                     End If
                 End If
@@ -195,8 +195,8 @@ Public Class FullTextSearchCriteriaBuilder
     End Function
 
     ''' <summary>
-    ''' A blank field name or blank word adds no operand. If all are blank, the returned group is
-    ''' empty.
+    ''' Each word matches anywhere in the field. A blank field name or blank word adds no operand.
+    ''' If all are blank, the returned group is empty.
     ''' </summary>
     Private Function AnalizzaString(ByVal listcheck As String, ByVal stringaTest() As String) As CriteriaOperator
 
@@ -209,7 +209,7 @@ Public Class FullTextSearchCriteriaBuilder
 
             If listcheck.Trim <> "" Then
                 If p.Trim <> "" Then
-                    go2.Operands.Add(New BinaryOperator(listcheck, "'" & p & "'", BinaryOperatorType.Like))
+                    go2.Operands.Add(New BinaryOperator(listcheck, "%" & p & "%", BinaryOperatorType.Like))
                 End If
             End If
 

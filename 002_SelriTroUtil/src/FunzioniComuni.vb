@@ -45,12 +45,12 @@ Public Module FunzioniComuni
           MessageBox.Show(Traduzione.Rl(9202) & labelcampo, APP_ERRORE)
           Return False
         Else
-          ' Creation errors are caught here, so True is returned whether or not the folder now
-          ' exists.
+          ' A folder that can't be created is reported like any other error, and False is returned.
           Try
             Directory.CreateDirectory(path)
           Catch ex As Exception
-
+            MessageBox.Show(Traduzione.Rl(9246) & labelcampo, APP_ERRORE)
+            Return False
           End Try
           Return True
         End If
@@ -94,8 +94,9 @@ Public Module FunzioniComuni
 
   Public Function Returnlingua(ByVal filetraduzione As String) As String
     Dim stringa As String = ""
+    Dim xmlreadr As Xml.XmlTextReader = Nothing
     Try
-      Dim xmlreadr As New Xml.XmlTextReader(filetraduzione)
+      xmlreadr = New Xml.XmlTextReader(filetraduzione)
       ' With no resolver, external DTDs and entities referenced by the file are not fetched.
       xmlreadr.XmlResolver = Nothing
       Dim kk As Boolean = False
@@ -114,6 +115,7 @@ Public Module FunzioniComuni
       End While
       xmlreadr.Close()
     Catch ex As Exception
+      If xmlreadr IsNot Nothing Then xmlreadr.Close()
       ' On any read or parse error the literal "9358" is returned in place of a name, so callers
       ' must tell it apart from a real value.
       Return "9358"
@@ -151,9 +153,8 @@ Public Module FunzioniComuni
     giorno = data.Day
     mese = data.Month
     anno = data.Year
-    ' Str puts a blank before each positive number ("1/ 3/ 2024"). The text is parsed with the
-    ' current culture, which must read the day first; the time part is midnight.
-    Dim datas As DateTime = DateTime.Parse("1/" & Str(mese) & "/" & Str(anno))
+    ' Built from its parts, so no culture reads it; the time part is midnight.
+    Dim datas As DateTime = New DateTime(anno, mese, 1)
     Return datas
   End Function
 
@@ -336,7 +337,7 @@ Public Module FunzioniComuni
     ' independently of both.
     If inserisciriga = True Then
       If sotto = False Then
-        gridview.OptionsView.NewItemRowPosition = DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom
+        gridview.OptionsView.NewItemRowPosition = DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Top
       Else
         gridview.OptionsView.NewItemRowPosition = DevExpress.XtraGrid.Views.Grid.NewItemRowPosition.Bottom
       End If
@@ -474,9 +475,13 @@ Public Module FunzioniComuni
           datanavigator1.Buttons.CustomButtons(1).Enabled = True
           datanavigator1.Buttons.CustomButtons(2).Enabled = True
         Case EnumDatanavigatorButtonsCustomizzati.ModificaAnteprimaStampaReload
-
+          If stato = EnumStato.Elimina Then
+            numero = coll.Count > 1
+          End If
           If numero = True And APP_PRIVILEGIUTENTE <> EnumTipoUtente.Guest Then
             datanavigator1.Buttons.CustomButtons(0).Enabled = True
+          Else
+            datanavigator1.Buttons.CustomButtons(0).Enabled = False
           End If
           datanavigator1.Buttons.CustomButtons(1).Enabled = True
           datanavigator1.Buttons.CustomButtons(2).Enabled = True

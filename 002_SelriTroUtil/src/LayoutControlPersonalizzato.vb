@@ -22,10 +22,10 @@ Public Module LayoutControlPersonalizzato
     ''' </summary>
     Public Sub InizializzaLayout(ByVal layout As LayoutControl, ByVal form As String, ByVal usaformpersonalizzate As Boolean)
         layout.RegisterUserCustomizatonForm(GetType(LayoutCustomizationForm))
-        CaricaLayoutPersonalizzato(layout, form, usaformpersonalizzate)
-        layout.Tag = form
         layout.OptionsSerialization.DiscardOldItems = True
         layout.LayoutVersion = Licenza.ReturnVersion(EnumVersione.MajorMinor, APP_VERSION)
+        CaricaLayoutPersonalizzato(layout, form, usaformpersonalizzate)
+        layout.Tag = form
     End Sub
 
     Public Sub CaricaLayoutPersonalizzato(ByRef layout As LayoutControl, ByVal form As String, ByVal caricaform As Boolean)

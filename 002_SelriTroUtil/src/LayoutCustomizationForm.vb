@@ -19,10 +19,11 @@ Partial Public Class LayoutCustomizationForm
             Dim oldControl As System.Windows.Forms.Control = existingPanelItem.Control
             Dim newPanel As New LayoutButtonPanel("")
             ' Swap inside BeginInit/EndInit so the item lays out once; clearing
-            ' oldControl.Parent removes it from layoutControl1.
+            ' oldControl.Parent removes it from layoutControl1, and it is released.
             existingPanelItem.BeginInit()
             existingPanelItem.Control = newPanel
             oldControl.Parent = Nothing
+            oldControl.Dispose()
             existingPanelItem.EndInit()
             newPanel.Register()
             existingPanelItem.Update()

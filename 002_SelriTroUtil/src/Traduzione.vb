@@ -69,7 +69,7 @@ Public Module Traduzione
 
             End Try
             If TypeOf (maschera) Is LookUpEdit Then
-                For Each col In maschera.Controls
+                For Each col In CType(maschera, LookUpEdit).Properties.Columns
                     ' Characters before position 7 are dropped, e.g. "ANAGR_CODICE" gives the key
                     ' "TIT_CODICE".
                     col.Caption = Rl("TIT_" & Mid(col.FieldName.ToString, 7))
@@ -194,9 +194,9 @@ Public Module Traduzione
                     testoprec = ccomp.Text
                     ccomp.Text = Rl(String.Format("{0}", nome))
 
-                    ' A result still starting with "LBL" counts as untranslated, and the previous
+                    ' A name missing from the table counts as untranslated, and the previous
                     ' caption is restored.
-                    If Left(ccomp.Text, 3) = "LBL" Then
+                    If APP_LanguageItems Is Nothing OrElse Not APP_LanguageItems.ContainsKey(UCase(nome)) Then
                         ccomp.Text = testoprec
                     Else
                         ccomp.CustomizationFormText = ccomp.Text

@@ -113,7 +113,7 @@ Public Module Validazione
     <System.Diagnostics.DebuggerStepThrough()> _
     Public Function ValidaIsdatePresent(ByVal textBox As Date, ByVal labelcampo As String) As Boolean
 
-        If textBox <= "31/12/2500" And textBox > "01/01/1000" Then
+        If textBox <= #12/31/2500# And textBox > #1/1/1000# Then
             Return True
         End If
 
@@ -127,7 +127,7 @@ Public Module Validazione
     <System.Diagnostics.DebuggerStepThrough()> _
     Public Function ValidaIsdatePresent(ByVal textBox As Date) As Boolean
 
-        If textBox > "01/01/1753" And textBox < "31/12/9000" Then
+        If textBox > #1/1/1753# And textBox < #12/31/9000# Then
             Return True
         End If
 
@@ -140,9 +140,8 @@ Public Module Validazione
 
         Try
 
-            ' A start date whose short-date text is 01/01/0001 counts as missing and fails. That
-            ' text is the default Date value under day/month or month/day formats.
-            If datainizio.ToShortDateString = "01/01/0001" Then Return False
+            ' A start date on 01/01/0001, the default Date value, counts as missing and fails.
+            If datainizio.Date = Date.MinValue Then Return False
 
             ' Equal start and end dates pass.
             If datainizio <= datafine Then
@@ -162,7 +161,7 @@ Public Module Validazione
         Try
 
             ' A default end date counts as not entered and passes whatever the start date.
-            If datafine.ToShortDateString = "01/01/0001" Then Return True
+            If datafine.Date = Date.MinValue Then Return True
 
             ' The comparison is strict here: equal start and end dates fail, unlike in
             ' ValidaDataMinMinoreDatafin.

@@ -15,12 +15,14 @@ Public Class ComandiTests
         Supporto.PagineScanner(2)
         Impostazioni.risoluzione = 150
         Impostazioni.tiposcansione = 1
+        Impostazioni.mostrainterfacciascanner = True
         Interfaccia.SuThreadUi(Sub()
                                    Dim modulo As FormScan = Supporto.ApriFormScan()
                                    Dim imaging As GdPictureImaging = CType(Supporto.Campo(modulo, "_GdPicture"), GdPictureImaging)
                                    Assert.Throws(Of ArgumentException)(Sub() modulo.BarButtonItemScanToPdf.PerformClick())
                                    Assert.Equal(150.0F, CSng(imaging.ImpostazioniTwain("Resolution")))
                                    Assert.Equal(TwainPixelType.TWPT_GRAY, imaging.ImpostazioniTwain("PixelType"))
+                                   Assert.False(CBool(imaging.ImpostazioniTwain("HideUI")))
                                    Assert.Equal(TwainStatus.TWAIN_SOURCE_OPEN, imaging.TwainGetState())
                                    Assert.Throws(Of ArgumentException)(Sub() modulo.BarButtonItemScantoJpg.PerformClick())
                                    imaging.ImpostazioniTwain.Clear()

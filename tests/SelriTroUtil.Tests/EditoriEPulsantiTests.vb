@@ -41,7 +41,7 @@ Public Class EditoriEPulsantiTests
         Dim vista As New GridView
         FunzioniComuni.GridviewAbilitato(vista, True, True)
         Assert.True(vista.OptionsBehavior.Editable)
-        Assert.Equal(NewItemRowPosition.Bottom, vista.OptionsView.NewItemRowPosition)
+        Assert.Equal(NewItemRowPosition.Top, vista.OptionsView.NewItemRowPosition)
         Assert.False(vista.OptionsView.ShowAutoFilterRow)
         FunzioniComuni.GridviewAbilitato(vista, False)
         Assert.Equal(NewItemRowPosition.None, vista.OptionsView.NewItemRowPosition)

@@ -9,14 +9,14 @@ Public Class FullTextTests
 
     <Fact>
     Public Sub ParoleSempliciESuPiuCampi()
-        Assert.Equal("((([Nome] Like '''mario''')) And (([Nome] Like '''rossi''')))", Criterio(FullTextSearchType.AllWords, "Nome", "mario rossi"))
-        Assert.Equal("((([Nome] Like '''roma''') Or ([Citta] Like '''roma''')))", Criterio(FullTextSearchType.AnyWord, "Nome;Citta", "roma"))
+        Assert.Equal("((([Nome] Like '%mario%')) And (([Nome] Like '%rossi%')))", Criterio(FullTextSearchType.AllWords, "Nome", "mario rossi"))
+        Assert.Equal("((([Nome] Like '%roma%') Or ([Citta] Like '%roma%')))", Criterio(FullTextSearchType.AnyWord, "Nome;Citta", "roma"))
     End Sub
 
     <Fact>
     Public Sub FraseTraVirgoletteEPercorsoConPunti()
-        Assert.Equal("((([Nome] Like '''mario''' And [Nome] Like '''rossi''')) And (([Nome] Like '''roma''')))", Criterio(FullTextSearchType.AllWords, "Nome", """mario rossi"" roma"))
-        Assert.Equal("(([Ordini][[Cliente][([Nome] Like '''mario''' Or [Nome] Like '''rossi''')]]))", Criterio(FullTextSearchType.AnyWord, "Ordini.Cliente.Nome", """mario rossi"""))
+        Assert.Equal("((([Nome] Like '%mario%' And [Nome] Like '%rossi%')) And (([Nome] Like '%roma%')))", Criterio(FullTextSearchType.AllWords, "Nome", """mario rossi"" roma"))
+        Assert.Equal("(([Ordini][[Cliente][([Nome] Like '%mario%' Or [Nome] Like '%rossi%')]]))", Criterio(FullTextSearchType.AnyWord, "Ordini.Cliente.Nome", """mario rossi"""))
     End Sub
 
 End Class

@@ -29,8 +29,13 @@ Public Class TraduzioneControlliTests
         Assert.Equal("Dati", schede.TabPages(0).Text)
         Dim finestra As New XtraForm
         finestra.Controls.Add(New TextBox With {.Name = "txtNote"})
+        Dim elenco As New LookUpEdit
+        elenco.Properties.Columns.Add(New LookUpColumnInfo("ANAGR_CODICE", ""))
+        finestra.Controls.Add(elenco)
         Traduzione.Traduci(finestra)
         Assert.Equal("Note", finestra.Controls(0).Text)
+        Assert.Equal("Cod.", elenco.Properties.Columns(0).Caption)
+        Assert.False(elenco.Properties.AllowNullInput)
         Dim riquadro As New GroupBox
         riquadro.Controls.AddRange(New Control() {New Button With {.Name = "BTNSalva"}, New CheckBox With {.Name = "CHECKAttivo"}, New Label With {.Name = "LBLEtichetta", .Text = "prima"}})
         Traduzione.TraduciControllo(riquadro, False)

@@ -24,14 +24,22 @@ Public Class ValidazioneTests
 
     <Fact>
     Public Sub DateConfrontateConInizioEFine()
-        Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1), "data"))
-        Assert.False(Validazione.ValidaIsdatePresent(New Date(900, 1, 1), "data"))
-        Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1)))
-        Assert.False(Validazione.ValidaIsdatePresent(New Date(1700, 1, 1)))
-        Assert.True(Validazione.ValidaDataMinMinoreDatafin(New Date(2024, 1, 1), New Date(2024, 1, 1)))
-        Assert.False(Validazione.ValidaDataMinMinoreDatafin(Date.MinValue, New Date(2024, 1, 1)))
-        Assert.False(Validazione.ValidaDataMinMinoreDatafinSepresente(New Date(2024, 1, 1), New Date(2024, 1, 1)))
-        Assert.True(Validazione.ValidaDataMinMinoreDatafinSepresente(New Date(2024, 5, 1), Date.MinValue))
+        ' A culture that reads the month first: the checks must not depend on it.
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
+        Try
+            Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1), "data"))
+            Assert.False(Validazione.ValidaIsdatePresent(New Date(900, 1, 1), "data"))
+            Assert.True(Validazione.ValidaIsdatePresent(New Date(2024, 3, 1)))
+            Assert.False(Validazione.ValidaIsdatePresent(New Date(1700, 1, 1)))
+            Assert.True(Validazione.ValidaDataMinMinoreDatafin(New Date(2024, 1, 1), New Date(2024, 1, 1)))
+            Assert.False(Validazione.ValidaDataMinMinoreDatafin(Date.MinValue, New Date(2024, 1, 1)))
+            Assert.False(Validazione.ValidaDataMinMinoreDatafinSepresente(New Date(2024, 1, 1), New Date(2024, 1, 1)))
+            Assert.True(Validazione.ValidaDataMinMinoreDatafinSepresente(New Date(2024, 5, 1), Date.MinValue))
+            Assert.Equal(New DateTime(2024, 3, 1), FunzioniComuni.DataPrimoGiornoMese(New Date(2024, 3, 17)))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
     End Sub
 
 End Class
@@ -48,7 +56,6 @@ Public Class FunzioniComuniTests
         Assert.Equal("ABC", FunzioniComuni.ConvertiSenzaChrSpeciali(" A.B-C "))
         Assert.Equal("Via Roma 1", FunzioniComuni.ConvertiSenzaChrSpecialiConSpazi("Via Roma, 1!"))
         Assert.Equal("20240301", Data.DataAlRovescio(New Date(2024, 3, 1)))
-        Assert.Equal(New DateTime(2024, 3, 1), FunzioniComuni.DataPrimoGiornoMese(New Date(2024, 3, 17)))
         Assert.Same(GetType(FunzioniComuni), FunzioniComuni.FindType("SelriTro.Util.FunzioniComuni"))
         Assert.Null(FunzioniComuni.FindType("Nessuna.Classe"))
     End Sub
@@ -78,6 +85,9 @@ Public Class FunzioniComuniTests
                                    messaggio = Interfaccia.Premi("OK")
                                    Assert.False(FunzioniComuni.VerificaEsistenzaFile(Path.Combine(cartella, "manca.txt"), "Documento"))
                                    Assert.EndsWith("Documento", messaggio.Testo)
+                                   messaggio = Interfaccia.Premi("OK")
+                                   Assert.False(FunzioniComuni.VerificaEsistenzaDirectory(Path.Combine(percorso, "sotto"), "Archivio", True))
+                                   Assert.EndsWith("Archivio", messaggio.Testo)
                                End Sub)
     End Sub
 
