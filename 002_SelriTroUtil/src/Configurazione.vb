@@ -85,8 +85,8 @@ Public Class Configurazione
             Dim fs As New FileStream(strFile, FileMode.Open)
             Try
                 Dim serializer As New XmlSerializer(GetType(Configurazione))
-                ' XmlSerializer builds the object with the parameterless constructor. Elements missing
-                ' from the file keep their initial values, such as Language "Italiano" and
+                ' XmlSerializer builds the object with the parameterless constructor. Elements
+                ' missing from the file keep their initial values, such as Language "Italiano" and
                 ' Verificautenti True.
                 Dim _cfg As Configurazione = CType(serializer.Deserialize(fs), Configurazione)
                 Return _cfg

@@ -45,12 +45,11 @@ Public Module FunzioniComuni
           MessageBox.Show(Traduzione.Rl(9202) & labelcampo, APP_ERRORE)
           Return False
         Else
-          ' A folder that can't be created is reported like any other error, and False is returned.
+          ' A folder that can't be created goes on to the outer Catch: its message, and False.
           Try
             Directory.CreateDirectory(path)
           Catch ex As Exception
-            MessageBox.Show(Traduzione.Rl(9246) & labelcampo, APP_ERRORE)
-            Return False
+            Throw
           End Try
           Return True
         End If
