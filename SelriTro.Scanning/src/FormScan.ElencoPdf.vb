@@ -13,18 +13,6 @@ Imports SelriTro.Util.Comuni
 Partial Public Class FormScan
     Inherits DevExpress.XtraBars.Ribbon.RibbonForm
 
-    Private Oggimaging As GdPictureImaging
-    ''' <summary>
-    ''' The OCR scan's PDF name is the one AggiungiPdfToElencofile lists.
-    ''' </summary>
-    Private Property NomePdfDaSalvare As String
-        Get
-            Return _outputConversion
-        End Get
-        Set(ByVal value As String)
-            _outputConversion = value
-        End Set
-    End Property
     Private Immaginecorrente As Integer
     Private Dizionariotesseract As TesseractDictionary
     Private Conta_Pass_OCR As Integer
@@ -45,7 +33,7 @@ Partial Public Class FormScan
     ''' Selected items are copied to a separate list first, because removing them while walking
     ''' SelectedIndices would shift the remaining indices.
     ''' </summary>
-    Private Sub Btn_Stacca_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemElimina.ItemClick
+    Private Sub Btn_Stacca_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemElimina.ItemClick
         Dim NewArrayList As ArrayList
         If Me.ListBoxControlElencofile.SelectedIndex > -1 Then
             NewArrayList = New ArrayList
@@ -64,7 +52,7 @@ Partial Public Class FormScan
     ''' Every resize writes the settings file, but only while AbilitaSalvaSizeFormOrizzontale is
     ''' set.
     ''' </summary>
-    Private Sub FormScan_Resize(ByVal e As Object, ByVal o As EventArgs) Handles Me.Resize
+    Private Sub FormScan_Resize(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Resize
         If AbilitaSalvaSizeFormOrizzontale Then
             My.Settings.Sizeorizzontale = Me.Size.Width
             My.Settings.Sizeverticale = Me.Size.Height
@@ -76,14 +64,14 @@ Partial Public Class FormScan
     ''' Like the resize handler, this persists only while its flag is set, and it saves on every
     ''' move.
     ''' </summary>
-    Private Sub SplitContainerControlMain_SplitterMoved(ByVal e As Object, ByVal o As EventArgs) Handles SplitContainerControlMain.SplitterMoved
+    Private Sub SplitContainerControlMain_SplitterMoved(ByVal sender As Object, ByVal e As EventArgs) Handles SplitContainerControlMain.SplitterMoved
         If AbilitaSalvaSplitMainSize Then
             My.Settings.SplitterMainPosition = Me.SplitContainerControlMain.SplitterPosition
             My.Settings.Save()
         End If
     End Sub
 
-    Private Sub SplitContainerControlSlave_SplitterMoved(ByVal e As Object, ByVal o As EventArgs) Handles SplitContainerControlSlave.SplitterMoved
+    Private Sub SplitContainerControlSlave_SplitterMoved(ByVal sender As Object, ByVal e As EventArgs) Handles SplitContainerControlSlave.SplitterMoved
         If AbilitaSalvaSplitSlaveSize Then
             My.Settings.SplitterSlavePosition = Me.SplitContainerControlSlave.SplitterPosition
             My.Settings.Save()
@@ -94,7 +82,7 @@ Partial Public Class FormScan
     ''' Only the path of the first selected item is kept, so a multi-file drag carries a single
     ''' file.
     ''' </summary>
-    Private Sub FileView1_FileViewDragStart(ByVal e As Object, ByVal o As FileViewDragStartEventArgs) Handles Elencofile.FileViewDragStart
+    Private Sub Elencofile_FileViewDragStart(ByVal sender As Object, ByVal e As FileViewDragStartEventArgs) Handles Elencofile.FileViewDragStart
         'Verifica estensione file
         NomefileselezionatoDropEnabled = Elencofile.FirstSelectedItem.Path
         If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
@@ -106,7 +94,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub ListBoxControlElencofile_DragDrop(ByVal e As Object, ByVal o As EventArgs) Handles ListBoxControlElencofile.DragDrop
+    Private Sub ListBoxControlElencofile_DragDrop(ByVal sender As Object, ByVal e As EventArgs) Handles ListBoxControlElencofile.DragDrop
         Try
             ' Any failure while adding is swallowed, and the list stays as it was.
             If Not String.IsNullOrEmpty(NomefileselezionatoDropEnabled) Then
@@ -123,7 +111,7 @@ Partial Public Class FormScan
     ''' The split source is the list entry just selected. It is cleared first, so a non-matching
     ''' or empty name leaves the split buttons disabled.
     ''' </summary>
-    Private Sub ListBoxControlElencofile_SelectedIndexChanged(ByVal e As Object, ByVal o As EventArgs) Handles ListBoxControlElencofile.SelectedIndexChanged
+    Private Sub ListBoxControlElencofile_SelectedIndexChanged(ByVal sender As Object, ByVal e As EventArgs) Handles ListBoxControlElencofile.SelectedIndexChanged
         Me.txtPdfdadividere.Text = ""
         Try
             If Not String.IsNullOrEmpty(CStr(Me.ListBoxControlElencofile.SelectedItem)) Then
@@ -139,7 +127,7 @@ Partial Public Class FormScan
         End Try
     End Sub
 
-    Private Sub BtnSu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemSu.ItemClick
+    Private Sub BtnSu_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemSu.ItemClick
         Dim Sinistra As String
         Dim Destra As String
         ' This needs exactly one selected item that is not already first. After the swap, the
@@ -153,7 +141,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub BtnGiu_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemSotto.ItemClick
+    Private Sub BtnGiu_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemSotto.ItemClick
         Dim Sinistra As String
         Dim Destra As String
         ' This mirrors BtnSu_Click. It needs a single selection that is not already last.
@@ -166,7 +154,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub txtPdfdadividere_TextChanged(ByVal e As Object, ByVal o As EventArgs) Handles txtPdfdadividere.TextChanged
+    Private Sub txtPdfdadividere_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtPdfdadividere.TextChanged
         If String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Me.btnDividiPdf.Enabled = False
             Me.btnEscludipdf.Enabled = False
@@ -182,7 +170,7 @@ Partial Public Class FormScan
     ''' The split page is 1-based and starts the second file. With 10 pages and a split at 4, the
     ''' first file gets pages 1-3 (indices 0-2) and the second gets pages 4-10.
     ''' </summary>
-    Private Sub btnDividiPdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnDividiPdf.Click
+    Private Sub btnDividiPdf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnDividiPdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineapartireda As Integer = 0
@@ -223,7 +211,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub btnEstraiPdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnEstraiPdf.Click
+    Private Sub btnEstraiPdf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEstraiPdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineda As Integer = 0
@@ -263,7 +251,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub btnEscludipdf_Click(ByVal e As Object, ByVal o As EventArgs) Handles btnEscludipdf.Click
+    Private Sub btnEscludipdf_Click(ByVal sender As Object, ByVal e As EventArgs) Handles btnEscludipdf.Click
         If Not String.IsNullOrEmpty(Me.txtPdfdadividere.Text) Then
             Try
                 Dim Pagineda As Integer = 0
@@ -303,7 +291,7 @@ Partial Public Class FormScan
         End If
     End Sub
 
-    Private Sub BtnSplash_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemInformazioni.ItemClick
+    Private Sub BtnSplash_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemInformazioni.ItemClick
         Dim Dlgabout As SplashScreen = New SplashScreen(LanguageLocale, DimensioneCarattereOCR, Tipofontinstallatodanome)
         Dlgabout.ControlBox = True
         Dlgabout.FormBorderStyle = FormBorderStyle.FixedSingle
@@ -321,7 +309,7 @@ Partial Public Class FormScan
         Dlgabout.ShowDialog()
     End Sub
 
-    Private Sub BtnHelp_Click(ByVal e As Object, ByVal o As ItemClickEventArgs) Handles BarButtonItemAiuto.ItemClick
+    Private Sub BtnHelp_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemAiuto.ItemClick
         ' Errors from starting the help target are ignored, so a missing target doesn't close the
         ' form.
         Try
@@ -330,11 +318,11 @@ Partial Public Class FormScan
         End Try
     End Sub
 
-    Private Sub Gestionegrafica_ItemClick(ByVal e As Object, ByVal o As ItemClickEventArgs)
+    Private Sub Gestionegrafica_ItemClick(ByVal sender As Object, ByVal e As ItemClickEventArgs)
         ' Each theme button's Tag holds the skin name. It is also stored in APP_LOOKANDFEEL so the
         ' choice is kept.
-        DefaultLookAndFeel1.LookAndFeel.SetSkinStyle(o.Item.Tag.ToString)
-        Dichiarazioni.APP_LOOKANDFEEL = o.Item.Tag.ToString
+        DefaultLookAndFeel1.LookAndFeel.SetSkinStyle(e.Item.Tag.ToString)
+        Dichiarazioni.APP_LOOKANDFEEL = e.Item.Tag.ToString
     End Sub
 
     ''' <summary>
@@ -384,46 +372,46 @@ Partial Public Class FormScan
     Public Sub PdfMultipaginaOcr()
         ' Everything below runs only if the default TWAIN source opens. Otherwise the current
         ' TWAIN state is shown.
-        If Oggimaging.TwainOpenDefaultSource(Me.Handle) Then
+        If _GdPictureImaging.TwainOpenDefaultSource(Me.Handle) Then
             VisualizzaImpostazione()
             Pagina_in_Scan_Corrente_Multipagina()
             ' The engine is reinitialised before the pass count is set, so the count applies to
             ' this scan.
-            Oggimaging.OCRTesseractReinit()
-            Oggimaging.OCRTesseractSetPassCount(Conta_Pass_OCR)
+            _GdPictureImaging.OCRTesseractReinit()
+            _GdPictureImaging.OCRTesseractSetPassCount(Conta_Pass_OCR)
             Immaginepresente = False
             ' The name is asked for only once. Later scans reuse the same name and folder, so they
             ' target the same PDF path.
-            If String.IsNullOrEmpty(NomePdfDaSalvare) Then
-                NomePdfDaSalvare = AccettaNomeFile(EnumTipofile.pdf)
+            If String.IsNullOrEmpty(_outputConversion) Then
+                _outputConversion = AccettaNomeFile(EnumTipofile.pdf)
             End If
-            If Not String.IsNullOrEmpty(NomePdfDaSalvare) Then
-                Pdfcorrente = Oggimaging.PdfOCRStart(Path.Combine(DirectoryTrattosuccessivo, NomePdfDaSalvare & Stringhe.Leggi(9170)), My.Settings.pdfa, NomePdfDaSalvare, "", "", "", "")
+            If Not String.IsNullOrEmpty(_outputConversion) Then
+                Pdfcorrente = _GdPictureImaging.PdfOCRStart(Path.Combine(DirectoryTrattosuccessivo, _outputConversion & Stringhe.Leggi(9170)), My.Settings.pdfa, _outputConversion, "", "", "", "")
                 Do
                     ' An acquired image of 0 means no image was produced, so nothing is added for
                     ' that round.
-                    Immaginecorrente = Oggimaging.TwainAcquireToGdPictureImage(Me.Handle)
+                    Immaginecorrente = _GdPictureImaging.TwainAcquireToGdPictureImage(Me.Handle)
                     If Immaginecorrente <> 0 Then
                         Immaginepresente = True
                         OttimizzaImmagine(Immaginecorrente)
-                        Oggimaging.PdfAddGdPictureImageToPdfOCR(Pdfcorrente, Immaginecorrente, Dizionariotesseract, Linguaocr, "")
+                        _GdPictureImaging.PdfAddGdPictureImageToPdfOCR(Pdfcorrente, Immaginecorrente, Dizionariotesseract, Linguaocr, "")
                         ' Each image is released once it has been added, so a long feeder run
                         ' holds one page at a time.
-                        Oggimaging.ReleaseGdPictureImage(Immaginecorrente)
+                        _GdPictureImaging.ReleaseGdPictureImage(Immaginecorrente)
                     End If
-                Loop While Oggimaging.TwainGetState() > 5
+                Loop While _GdPictureImaging.TwainGetState() > 5
                 ' The PDF is closed even when no page arrived. It is listed only if at least one
                 ' page was added.
-                Oggimaging.PdfOCRStop(Pdfcorrente)
+                _GdPictureImaging.PdfOCRStop(Pdfcorrente)
                 If Immaginepresente Then
                     AggiungiPdfToElencofile()
                 End If
             End If
             ' The source is closed on every path after opening, including when the save dialog was
             ' cancelled.
-            Oggimaging.TwainCloseSource()
+            _GdPictureImaging.TwainCloseSource()
         Else
-            MsgBox(Stringhe.Leggi(9182) & Oggimaging.TwainGetState().ToString)
+            MsgBox(Stringhe.Leggi(9182) & _GdPictureImaging.TwainGetState().ToString)
             'errore stato twain
         End If
     End Sub

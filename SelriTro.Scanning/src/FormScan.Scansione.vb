@@ -11,19 +11,10 @@ Partial Public Class FormScan
         pdf
     End Enum
 
-    Dim _GdPictureImaging As GdPictureImaging
     Dim _outputConversion As String
     Dim _iImage As Integer
     Dim _iPages As Integer
     Dim _pdfId As Integer
-    ''' <summary>
-    ''' The PDF folder is the one AccettaNomeFile keeps from the save dialog.
-    ''' </summary>
-    ReadOnly Property _pathPDF As String
-        Get
-            Return DirectoryTrattosuccessivo
-        End Get
-    End Property
     Dim _AppAziendaInCorso As String
     Dim _BloccaChiusura As Boolean
 
@@ -37,7 +28,7 @@ Partial Public Class FormScan
                 _outputConversion = AccettaNomeFile(EnumTipofile.pdf)
             End If
             If Not String.IsNullOrEmpty(_outputConversion) Then
-                _pdfId = _GdPictureImaging.TwainPdfStart(Path.Combine(_pathPDF, _outputConversion & ".pdf"), My.Settings.pdfa, _outputConversion, "", "", "", "")
+                _pdfId = _GdPictureImaging.TwainPdfStart(Path.Combine(DirectoryTrattosuccessivo, _outputConversion & ".pdf"), My.Settings.pdfa, _outputConversion, "", "", "", "")
                 Do
                     _iImage = _GdPictureImaging.TwainAcquireToGdPictureImage(Me.Handle)
                     ' An id of 0 means no image came back, so there is nothing to process or
@@ -80,7 +71,7 @@ Partial Public Class FormScan
         ' This path must be built exactly as the one passed to TwainPdfStart. The match is an
         ' exact string comparison, so a path that differs only in letter case counts as a new
         ' entry.
-        Dim _fileName As String = Path.Combine(_pathPDF, _outputConversion & ".pdf")
+        Dim _fileName As String = Path.Combine(DirectoryTrattosuccessivo, _outputConversion & ".pdf")
         Dim trovato As Boolean = False
         ' If the file is already listed, that entry is selected and no duplicate is added.
         For index As Integer = 0 To ListBoxControlElencofile.Items.Count - 1

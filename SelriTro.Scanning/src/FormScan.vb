@@ -97,7 +97,7 @@ Partial Public Class FormScan
     ''' This imaging object belongs to the form. It is Nothing until assigned, so any use before
     ''' then raises NullReferenceException.
     ''' </summary>
-    Private _GdPicture As GdPicture.GdPictureImaging
+    Private _GdPictureImaging As GdPicture.GdPictureImaging
 
     'Abilitazione a salvare il file
     Private Salvaonvia As String
@@ -178,13 +178,10 @@ Partial Public Class FormScan
 #Region "caricamento e comandi"
 
     ''' <summary>
-    ''' One imaging object serves the form under the three names its files use. Size and splitter
-    ''' positions are restored before their handlers may save them.
+    ''' Size and splitter positions are restored before their handlers may save them.
     ''' </summary>
     Private Sub FormScan_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        _GdPicture = New GdPicture.GdPictureImaging
-        _GdPictureImaging = _GdPicture
-        Oggimaging = _GdPicture
+        _GdPictureImaging = New GdPicture.GdPictureImaging
 
         ' Nome, versione e copyright sono quelli dell'assembly del programma
         Dim informazioni As New Microsoft.VisualBasic.ApplicationServices.AssemblyInfo(GetType(FormScan).Assembly)
@@ -237,7 +234,7 @@ Partial Public Class FormScan
                     If _iImage <> 0 Then
                         _iPages += 1
                         OttimizzaImmagine(_iImage)
-                        _GdPictureImaging.SaveAsJPEG(_iImage, Path.Combine(_pathPDF, _outputConversion & "_" & _iPages & ".jpg"))
+                        _GdPictureImaging.SaveAsJPEG(_iImage, Path.Combine(DirectoryTrattosuccessivo, _outputConversion & "_" & _iPages & ".jpg"))
                         _GdPictureImaging.ReleaseGdPictureImage(_iImage)
                     End If
                 Loop While _GdPictureImaging.TwainGetState() > 5
@@ -306,8 +303,8 @@ Partial Public Class FormScan
                 pdfdocumentounito.AddPage(pagina)
             Next
         Next
-        pdfdocumentounito.Save(Path.Combine(_pathPDF, NomePdf & ".pdf"))
-        AggiornaStatus(Path.Combine(_pathPDF, NomePdf & ".pdf"))
+        pdfdocumentounito.Save(Path.Combine(DirectoryTrattosuccessivo, NomePdf & ".pdf"))
+        AggiornaStatus(Path.Combine(DirectoryTrattosuccessivo, NomePdf & ".pdf"))
     End Sub
 
     Private Sub ListBoxControlElencofile_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles ListBoxControlElencofile.DragEnter, ListBoxControlElencofile.DragOver

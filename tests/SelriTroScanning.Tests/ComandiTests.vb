@@ -18,7 +18,7 @@ Public Class ComandiTests
         Impostazioni.mostrainterfacciascanner = True
         Interfaccia.SuThreadUi(Sub()
                                    Dim modulo As FormScan = Supporto.ApriFormScan()
-                                   Dim imaging As GdPictureImaging = CType(Supporto.Campo(modulo, "_GdPicture"), GdPictureImaging)
+                                   Dim imaging As GdPictureImaging = CType(Supporto.Campo(modulo, "_GdPictureImaging"), GdPictureImaging)
                                    Assert.Throws(Of ArgumentException)(Sub() modulo.BarButtonItemScanToPdf.PerformClick())
                                    Assert.Equal(150.0F, CSng(imaging.ImpostazioniTwain("Resolution")))
                                    Assert.Equal(TwainPixelType.TWPT_GRAY, imaging.ImpostazioniTwain("PixelType"))
