@@ -58,7 +58,7 @@ Partial Public Class FormScan
             _GdPictureImaging.TwainCloseSource()
         Else
             ' The current TWAIN state is shown alongside the error to show how far the open got.
-            MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.ApriTwN), _GdPictureImaging.TwainGetState()))
+            MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.Apertura_dello_scanner), _GdPictureImaging.TwainGetState()))
         End If
 
     End Sub
@@ -184,24 +184,24 @@ Partial Public Class FormScan
     ''' <remarks></remarks>
     Public Sub Traduzione()
 
-        Me.Text = String.Format(My.Resources.FormBase_Fo, Dichiarazioni.APP_NAME, Licenza.ReturnVersion(Dichiarazioni.EnumVersione.Major, Dichiarazioni.APP_VERSION), Dichiarazioni.APP_COPYRIGHT, _AppAziendaInCorso)
-        BarButtonItemInformazioni.Description = Localizzazione.Traduci(My.Resources.Informa)
+        Me.Text = String.Format(My.Resources.Titolo_finestra, Dichiarazioni.APP_NAME, Licenza.ReturnVersion(Dichiarazioni.EnumVersione.Major, Dichiarazioni.APP_VERSION), Dichiarazioni.APP_COPYRIGHT, _AppAziendaInCorso)
+        BarButtonItemInformazioni.Description = Localizzazione.Traduci(My.Resources.Informazioni)
 
-        BarButtonItemScantoJpg.Caption = Localizzazione.Traduci(My.Resources.Scanni)
+        BarButtonItemScantoJpg.Caption = Localizzazione.Traduci(My.Resources.Scansiona_in_immagine)
 
-        BarButtonItemScanToPdf.Caption = Localizzazione.Traduci(My.Resources.Scanni__pdf)
-        BarButtonItemImpostazioniscanner.Caption = Localizzazione.Traduci(My.Resources.Imposta)
-        BarButtonItemImpostaScanner.Caption = Localizzazione.Traduci(My.Resources.Imposta)
-        BarButtonItemAiuto.Caption = Localizzazione.Traduci(My.Resources.Ai)
+        BarButtonItemScanToPdf.Caption = Localizzazione.Traduci(My.Resources.Scansiona_in_pdf)
+        BarButtonItemImpostazioniscanner.Caption = Localizzazione.Traduci(My.Resources.Imposta_scanner)
+        BarButtonItemImpostaScanner.Caption = Localizzazione.Traduci(My.Resources.Imposta_scanner)
+        BarButtonItemAiuto.Caption = Localizzazione.Traduci(My.Resources.Guida)
 
-        BarButtonItemUscita.Caption = Localizzazione.Traduci(My.Resources.Es)
+        BarButtonItemUscita.Caption = Localizzazione.Traduci(My.Resources.Chiudi)
 
-        RibbonPageGroupScanning.Text = Localizzazione.Traduci(My.Resources.Sc)
-        RibbonPageGroupImpostazioni.Text = Localizzazione.Traduci(My.Resources.IM)
+        RibbonPageGroupScanning.Text = Localizzazione.Traduci(My.Resources.Scansione)
+        RibbonPageGroupImpostazioni.Text = Localizzazione.Traduci(My.Resources.Impostazioni)
 
-        RibbonPageGroupAiuto.Text = Localizzazione.Traduci(My.Resources.Ai2)
+        RibbonPageGroupAiuto.Text = Localizzazione.Traduci(My.Resources.Aiuto)
 
-        RibbonPageGroupUscita.Text = Localizzazione.Traduci(My.Resources.Es2)
+        RibbonPageGroupUscita.Text = Localizzazione.Traduci(My.Resources.Uscita)
 
 
         XtraTabPageEsplorafile.Text = Localizzazione.Traduci(My.Resources.EsploraFile)
@@ -214,17 +214,17 @@ Partial Public Class FormScan
         XtraTabPagemerge.Text = Localizzazione.Traduci(My.Resources.UnisciPDF)
         XtraTabPageSplit.Text = Localizzazione.Traduci(My.Resources.DividiPDF)
 
-        BarButtonItemNuovalista.Caption = Localizzazione.Traduci(My.Resources.NuovoEle)
-        BarButtonItemSu.Caption = Localizzazione.Traduci(My.Resources.SposXplus)
-        BarButtonItemSotto.Caption = Localizzazione.Traduci(My.Resources.SposXDown)
-        BarButtonItemElimina.Caption = Localizzazione.Traduci(My.Resources.Canella)
+        BarButtonItemNuovalista.Caption = Localizzazione.Traduci(My.Resources.Nuovo_elenco)
+        BarButtonItemSu.Caption = Localizzazione.Traduci(My.Resources.Sposta_su)
+        BarButtonItemSotto.Caption = Localizzazione.Traduci(My.Resources.Sposta_giu)
+        BarButtonItemElimina.Caption = Localizzazione.Traduci(My.Resources.Cancella)
         BarButtonItemSalva.Caption = Localizzazione.Traduci(My.Resources.Salvapdf)
 
-        GroupControlDivdiPdf.Text = Localizzazione.Traduci(My.Resources.Divipdf)
-        btnDividiPdf.Text = Localizzazione.Traduci(My.Resources.Divipdf)
+        GroupControlDivdiPdf.Text = Localizzazione.Traduci(My.Resources.Dividi_pdf)
+        btnDividiPdf.Text = Localizzazione.Traduci(My.Resources.Dividi_pdf)
         btnEstraiPdf.Text = Localizzazione.Traduci(My.Resources.Estrai)
         btnEscludipdf.Text = Localizzazione.Traduci(My.Resources.Escludi)
-        labelDividiilfiledallapagina.Text = Localizzazione.Traduci(My.Resources.Divid)
+        labelDividiilfiledallapagina.Text = Localizzazione.Traduci(My.Resources.Dividi_il_file_dalla_pagina)
         LabelEstraifiledallapagina.Text = Localizzazione.Traduci(My.Resources.Estrai_il_file_dalla_pagina_numero)
         LabelEscludifiledallapagina.Text = Localizzazione.Traduci(My.Resources.Escludi_il_file_dalla_pagina_numero_alla_pagina_numero_compresa)
         LabelControl3inclusa.Text = Localizzazione.Traduci(My.Resources.inclusa)

@@ -241,7 +241,7 @@ Partial Public Class FormScan
             End If
             _GdPictureImaging.TwainCloseSource()
         Else
-            MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.ApriTwN), _GdPictureImaging.TwainGetState()))
+            MsgBox(String.Format(My.Resources.Errore_apertura_scanner_state, Localizzazione.Traduci(My.Resources.Apertura_dello_scanner), _GdPictureImaging.TwainGetState()))
         End If
     End Sub
 

@@ -48,9 +48,9 @@ Namespace My.Resources
         '''<summary>
         '''  Cerca una stringa localizzata simile a {0} {1} - {2} {3}.
         '''</summary>
-        Friend ReadOnly Property FormBase_Fo() As String
+        Friend ReadOnly Property Titolo_finestra() As String
             Get
-                Return ResourceManager.GetString("FormBase_Fo", resourceCulture)
+                Return ResourceManager.GetString("Titolo_finestra", resourceCulture)
             End Get
         End Property
         
@@ -66,99 +66,99 @@ Namespace My.Resources
         '''<summary>
         '''  Cerca una stringa localizzata simile a apertura dello scanner.
         '''</summary>
-        Friend ReadOnly Property ApriTwN() As String
+        Friend ReadOnly Property Apertura_dello_scanner() As String
             Get
-                Return ResourceManager.GetString("ApriTwN", resourceCulture)
+                Return ResourceManager.GetString("Apertura_dello_scanner", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Informazioni.
         '''</summary>
-        Friend ReadOnly Property Informa() As String
+        Friend ReadOnly Property Informazioni() As String
             Get
-                Return ResourceManager.GetString("Informa", resourceCulture)
+                Return ResourceManager.GetString("Informazioni", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Scansiona in immagine.
         '''</summary>
-        Friend ReadOnly Property Scanni() As String
+        Friend ReadOnly Property Scansiona_in_immagine() As String
             Get
-                Return ResourceManager.GetString("Scanni", resourceCulture)
+                Return ResourceManager.GetString("Scansiona_in_immagine", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Scansiona in pdf.
         '''</summary>
-        Friend ReadOnly Property Scanni__pdf() As String
+        Friend ReadOnly Property Scansiona_in_pdf() As String
             Get
-                Return ResourceManager.GetString("Scanni__pdf", resourceCulture)
+                Return ResourceManager.GetString("Scansiona_in_pdf", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Imposta scanner.
         '''</summary>
-        Friend ReadOnly Property Imposta() As String
+        Friend ReadOnly Property Imposta_scanner() As String
             Get
-                Return ResourceManager.GetString("Imposta", resourceCulture)
+                Return ResourceManager.GetString("Imposta_scanner", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Guida.
         '''</summary>
-        Friend ReadOnly Property Ai() As String
+        Friend ReadOnly Property Guida() As String
             Get
-                Return ResourceManager.GetString("Ai", resourceCulture)
+                Return ResourceManager.GetString("Guida", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Chiudi.
         '''</summary>
-        Friend ReadOnly Property Es() As String
+        Friend ReadOnly Property Chiudi() As String
             Get
-                Return ResourceManager.GetString("Es", resourceCulture)
+                Return ResourceManager.GetString("Chiudi", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Scansione.
         '''</summary>
-        Friend ReadOnly Property Sc() As String
+        Friend ReadOnly Property Scansione() As String
             Get
-                Return ResourceManager.GetString("Sc", resourceCulture)
+                Return ResourceManager.GetString("Scansione", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Impostazioni.
         '''</summary>
-        Friend ReadOnly Property IM() As String
+        Friend ReadOnly Property Impostazioni() As String
             Get
-                Return ResourceManager.GetString("IM", resourceCulture)
+                Return ResourceManager.GetString("Impostazioni", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Aiuto.
         '''</summary>
-        Friend ReadOnly Property Ai2() As String
+        Friend ReadOnly Property Aiuto() As String
             Get
-                Return ResourceManager.GetString("Ai2", resourceCulture)
+                Return ResourceManager.GetString("Aiuto", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Uscita.
         '''</summary>
-        Friend ReadOnly Property Es2() As String
+        Friend ReadOnly Property Uscita() As String
             Get
-                Return ResourceManager.GetString("Es2", resourceCulture)
+                Return ResourceManager.GetString("Uscita", resourceCulture)
             End Get
         End Property
         
@@ -219,36 +219,36 @@ Namespace My.Resources
         '''<summary>
         '''  Cerca una stringa localizzata simile a Nuovo elenco.
         '''</summary>
-        Friend ReadOnly Property NuovoEle() As String
+        Friend ReadOnly Property Nuovo_elenco() As String
             Get
-                Return ResourceManager.GetString("NuovoEle", resourceCulture)
+                Return ResourceManager.GetString("Nuovo_elenco", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Sposta su.
         '''</summary>
-        Friend ReadOnly Property SposXplus() As String
+        Friend ReadOnly Property Sposta_su() As String
             Get
-                Return ResourceManager.GetString("SposXplus", resourceCulture)
+                Return ResourceManager.GetString("Sposta_su", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Sposta giù.
         '''</summary>
-        Friend ReadOnly Property SposXDown() As String
+        Friend ReadOnly Property Sposta_giu() As String
             Get
-                Return ResourceManager.GetString("SposXDown", resourceCulture)
+                Return ResourceManager.GetString("Sposta_giu", resourceCulture)
             End Get
         End Property
         
         '''<summary>
         '''  Cerca una stringa localizzata simile a Cancella.
         '''</summary>
-        Friend ReadOnly Property Canella() As String
+        Friend ReadOnly Property Cancella() As String
             Get
-                Return ResourceManager.GetString("Canella", resourceCulture)
+                Return ResourceManager.GetString("Cancella", resourceCulture)
             End Get
         End Property
         
@@ -264,9 +264,9 @@ Namespace My.Resources
         '''<summary>
         '''  Cerca una stringa localizzata simile a Dividi pdf.
         '''</summary>
-        Friend ReadOnly Property Divipdf() As String
+        Friend ReadOnly Property Dividi_pdf() As String
             Get
-                Return ResourceManager.GetString("Divipdf", resourceCulture)
+                Return ResourceManager.GetString("Dividi_pdf", resourceCulture)
             End Get
         End Property
         
@@ -291,9 +291,9 @@ Namespace My.Resources
         '''<summary>
         '''  Cerca una stringa localizzata simile a Dividi il file dalla pagina.
         '''</summary>
-        Friend ReadOnly Property Divid() As String
+        Friend ReadOnly Property Dividi_il_file_dalla_pagina() As String
             Get
-                Return ResourceManager.GetString("Divid", resourceCulture)
+                Return ResourceManager.GetString("Dividi_il_file_dalla_pagina", resourceCulture)
             End Get
         End Property
         
