@@ -39,7 +39,7 @@ Partial Class FormScan
         Me.ListBoxControlElencofile = New DevExpress.XtraEditors.ListBoxControl
         Me.StandaloneBarDockControlUniscipdf = New DevExpress.XtraBars.StandaloneBarDockControl
         Me.XtraTabPageSplit = New DevExpress.XtraTab.XtraTabPage
-        Me.GroupControlDivdiPdf = New DevExpress.XtraEditors.GroupControl
+        Me.GroupControlDividiPdf = New DevExpress.XtraEditors.GroupControl
         Me.LabelControl7inclusa = New DevExpress.XtraEditors.LabelControl
         Me.LabelControl8inclusa = New DevExpress.XtraEditors.LabelControl
         Me.LabelControlinclusa = New DevExpress.XtraEditors.LabelControl
@@ -72,7 +72,7 @@ Partial Class FormScan
         Me.barDockControlBottom = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlLeft = New DevExpress.XtraBars.BarDockControl
         Me.barDockControlRight = New DevExpress.XtraBars.BarDockControl
-        Me.BarButtonItemDividiPDf = New DevExpress.XtraBars.BarButtonItem
+        Me.BarButtonItemDividiPdf = New DevExpress.XtraBars.BarButtonItem
         CType(Me.RibbonControl, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ApplicationMenu1, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ClientPanel, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -93,8 +93,8 @@ Partial Class FormScan
         Me.XtraTabPagemerge.SuspendLayout()
         CType(Me.ListBoxControlElencofile, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.XtraTabPageSplit.SuspendLayout()
-        CType(Me.GroupControlDivdiPdf, System.ComponentModel.ISupportInitialize).BeginInit()
-        Me.GroupControlDivdiPdf.SuspendLayout()
+        CType(Me.GroupControlDividiPdf, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupControlDividiPdf.SuspendLayout()
         CType(Me.txtEscludia.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtEscludida.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.txtEstraida.Properties, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -389,38 +389,38 @@ Partial Class FormScan
         '
         'XtraTabPageSplit
         '
-        Me.XtraTabPageSplit.Controls.Add(Me.GroupControlDivdiPdf)
+        Me.XtraTabPageSplit.Controls.Add(Me.GroupControlDividiPdf)
         Me.XtraTabPageSplit.Name = "XtraTabPageSplit"
         Me.XtraTabPageSplit.Size = New System.Drawing.Size(584, 122)
         Me.XtraTabPageSplit.Text = "Dividi Pdf"
         '
-        'GroupControlDivdiPdf
+        'GroupControlDividiPdf
         '
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl7inclusa)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl8inclusa)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControlinclusa)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl6inclusa)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl3inclusa)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.btnEstraiPdf)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.btnEscludipdf)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl1alla)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtEscludia)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtEscludida)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelEscludifiledallapagina)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelControl2alla)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtEstraida)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtEstraia)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.LabelEstraifiledallapagina)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.btnDividiPdf)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtDividi)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.labelDividiilfiledallapagina)
-        Me.GroupControlDivdiPdf.Controls.Add(Me.txtPdfdadividere)
-        Me.GroupControlDivdiPdf.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.GroupControlDivdiPdf.Location = New System.Drawing.Point(0, 0)
-        Me.GroupControlDivdiPdf.Name = "GroupControlDivdiPdf"
-        Me.GroupControlDivdiPdf.Size = New System.Drawing.Size(584, 122)
-        Me.GroupControlDivdiPdf.TabIndex = 0
-        Me.GroupControlDivdiPdf.Text = "Dividi Pdf"
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl7inclusa)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl8inclusa)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControlinclusa)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl6inclusa)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl3inclusa)
+        Me.GroupControlDividiPdf.Controls.Add(Me.btnEstraiPdf)
+        Me.GroupControlDividiPdf.Controls.Add(Me.btnEscludipdf)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl1alla)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtEscludia)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtEscludida)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelEscludifiledallapagina)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelControl2alla)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtEstraida)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtEstraia)
+        Me.GroupControlDividiPdf.Controls.Add(Me.LabelEstraifiledallapagina)
+        Me.GroupControlDividiPdf.Controls.Add(Me.btnDividiPdf)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtDividi)
+        Me.GroupControlDividiPdf.Controls.Add(Me.labelDividiilfiledallapagina)
+        Me.GroupControlDividiPdf.Controls.Add(Me.txtPdfdadividere)
+        Me.GroupControlDividiPdf.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.GroupControlDividiPdf.Location = New System.Drawing.Point(0, 0)
+        Me.GroupControlDividiPdf.Name = "GroupControlDividiPdf"
+        Me.GroupControlDividiPdf.Size = New System.Drawing.Size(584, 122)
+        Me.GroupControlDividiPdf.TabIndex = 0
+        Me.GroupControlDividiPdf.Text = "Dividi Pdf"
         '
         'LabelControl7inclusa
         '
@@ -624,7 +624,7 @@ Partial Class FormScan
         Me.BarManager1.DockControls.Add(Me.barDockControlRight)
         Me.BarManager1.DockControls.Add(Me.StandaloneBarDockControlUniscipdf)
         Me.BarManager1.Form = Me
-        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarButtonItemNuovalista, Me.BarButtonItemSu, Me.BarButtonItemSotto, Me.BarButtonItemElimina, Me.BarButtonItemSalva, Me.BarButtonItemDividiPDf})
+        Me.BarManager1.Items.AddRange(New DevExpress.XtraBars.BarItem() {Me.BarButtonItemNuovalista, Me.BarButtonItemSu, Me.BarButtonItemSotto, Me.BarButtonItemElimina, Me.BarButtonItemSalva, Me.BarButtonItemDividiPdf})
         Me.BarManager1.MainMenu = Me.BarUniscipdf
         Me.BarManager1.MaxItemId = 6
         '
@@ -687,13 +687,13 @@ Partial Class FormScan
         Me.BarButtonItemSalva.Name = "BarButtonItemSalva"
         Me.BarButtonItemSalva.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
         '
-        'BarButtonItemDividiPDf
+        'BarButtonItemDividiPdf
         '
-        Me.BarButtonItemDividiPDf.Caption = "Dividi PDf"
-        Me.BarButtonItemDividiPDf.Glyph = CType(resources.GetObject("BarButtonItemDividiPDf.Glyph"), System.Drawing.Image)
-        Me.BarButtonItemDividiPDf.Id = 5
-        Me.BarButtonItemDividiPDf.Name = "BarButtonItemDividiPDf"
-        Me.BarButtonItemDividiPDf.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
+        Me.BarButtonItemDividiPdf.Caption = "Dividi PDf"
+        Me.BarButtonItemDividiPdf.Glyph = CType(resources.GetObject("BarButtonItemDividiPdf.Glyph"), System.Drawing.Image)
+        Me.BarButtonItemDividiPdf.Id = 5
+        Me.BarButtonItemDividiPdf.Name = "BarButtonItemDividiPdf"
+        Me.BarButtonItemDividiPdf.PaintStyle = DevExpress.XtraBars.BarItemPaintStyle.CaptionGlyph
         '
         'FormScan
         '
@@ -734,9 +734,9 @@ Partial Class FormScan
         Me.XtraTabPagemerge.ResumeLayout(False)
         CType(Me.ListBoxControlElencofile, System.ComponentModel.ISupportInitialize).EndInit()
         Me.XtraTabPageSplit.ResumeLayout(False)
-        CType(Me.GroupControlDivdiPdf, System.ComponentModel.ISupportInitialize).EndInit()
-        Me.GroupControlDivdiPdf.ResumeLayout(False)
-        Me.GroupControlDivdiPdf.PerformLayout()
+        CType(Me.GroupControlDividiPdf, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupControlDividiPdf.ResumeLayout(False)
+        Me.GroupControlDividiPdf.PerformLayout()
         CType(Me.txtEscludia.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.txtEscludida.Properties, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.txtEstraida.Properties, System.ComponentModel.ISupportInitialize).EndInit()

@@ -34,15 +34,15 @@ Partial Public Class FormScan
     ''' SelectedIndices would shift the remaining indices.
     ''' </summary>
     Private Sub Btn_Stacca_Click(ByVal sender As Object, ByVal e As ItemClickEventArgs) Handles BarButtonItemElimina.ItemClick
-        Dim NewArrayList As ArrayList
+        Dim Selezionati As ArrayList
         If Me.ListBoxControlElencofile.SelectedIndex > -1 Then
-            NewArrayList = New ArrayList
+            Selezionati = New ArrayList
             For Each indice As Integer In Me.ListBoxControlElencofile.SelectedIndices
-                NewArrayList.Add(Me.ListBoxControlElencofile.Items(indice))
+                Selezionati.Add(Me.ListBoxControlElencofile.Items(indice))
             Next
             ' Items are removed by value, so if the same path is listed twice, Remove takes the
             ' first match, which may not be the selected one.
-            For Each Nomefilerimosso As Object In NewArrayList
+            For Each Nomefilerimosso As Object In Selezionati
                 Me.ListBoxControlElencofile.Items.Remove(Nomefilerimosso)
             Next
         End If
@@ -117,8 +117,8 @@ Partial Public Class FormScan
             If Not String.IsNullOrEmpty(CStr(Me.ListBoxControlElencofile.SelectedItem)) Then
                 If Strings.Right(CStr(Me.ListBoxControlElencofile.SelectedItem), 3) = Stringhe.Leggi(8510) Then
                     Me.txtPdfdadividere.Text = CStr(Me.ListBoxControlElencofile.SelectedItem)
-                    Dim pdfdocumentstreamoutput As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(Me.txtPdfdadividere.Text, PdfDocumentOpenMode.Import)
-                    PagineTotali = pdfdocumentstreamoutput.PageCount
+                    Dim pdfdocumentorigine As PdfSharp.Pdf.PdfDocument = PdfSharp.Pdf.IO.PdfReader.Open(Me.txtPdfdadividere.Text, PdfDocumentOpenMode.Import)
+                    PagineTotali = pdfdocumentorigine.PageCount
                 End If
             End If
         Catch ex As Exception
@@ -399,7 +399,7 @@ Partial Public Class FormScan
                         ' holds one page at a time.
                         _GdPictureImaging.ReleaseGdPictureImage(Immaginecorrente)
                     End If
-                Loop While _GdPictureImaging.TwainGetState() > 5
+                Loop While _GdPictureImaging.TwainGetState() > TwainStatus.TWAIN_SOURCE_ENABLED
                 ' The PDF is closed even when no page arrived. It is listed only if at least one
                 ' page was added.
                 _GdPictureImaging.PdfOCRStop(Pdfcorrente)

@@ -46,7 +46,7 @@ Partial Public Class FormScan
                         ' before.
                         _GdPictureImaging.ReleaseGdPictureImage(_iImage)
                     End If
-                Loop While _GdPictureImaging.TwainGetState() > 5
+                Loop While _GdPictureImaging.TwainGetState() > TwainStatus.TWAIN_SOURCE_ENABLED
                 ' The PDF is closed before it is added to the list, so the list only ever holds
                 ' finished files.
                 _GdPictureImaging.TwainPdfStop(_pdfId)
@@ -220,7 +220,7 @@ Partial Public Class FormScan
         BarButtonItemElimina.Caption = Localizzazione.Traduci(My.Resources.Cancella)
         BarButtonItemSalva.Caption = Localizzazione.Traduci(My.Resources.Salvapdf)
 
-        GroupControlDivdiPdf.Text = Localizzazione.Traduci(My.Resources.Dividi_pdf)
+        GroupControlDividiPdf.Text = Localizzazione.Traduci(My.Resources.Dividi_pdf)
         btnDividiPdf.Text = Localizzazione.Traduci(My.Resources.Dividi_pdf)
         btnEstraiPdf.Text = Localizzazione.Traduci(My.Resources.Estrai)
         btnEscludipdf.Text = Localizzazione.Traduci(My.Resources.Escludi)

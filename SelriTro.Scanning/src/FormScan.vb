@@ -66,8 +66,8 @@ Partial Public Class FormScan
     Friend WithEvents XtraTabControlSpliteMerge As DevExpress.XtraTab.XtraTabControl
     Friend WithEvents XtraTabPagemerge As DevExpress.XtraTab.XtraTabPage
     Friend WithEvents XtraTabPageSplit As DevExpress.XtraTab.XtraTabPage
-    Friend WithEvents BarButtonItemDividiPDf As DevExpress.XtraBars.BarButtonItem
-    Friend WithEvents GroupControlDivdiPdf As DevExpress.XtraEditors.GroupControl
+    Friend WithEvents BarButtonItemDividiPdf As DevExpress.XtraBars.BarButtonItem
+    Friend WithEvents GroupControlDividiPdf As DevExpress.XtraEditors.GroupControl
     Friend WithEvents txtPdfdadividere As DevExpress.XtraEditors.TextEdit
     Friend WithEvents labelDividiilfiledallapagina As System.Windows.Forms.Label
     Friend WithEvents txtDividi As DevExpress.XtraEditors.TextEdit
@@ -237,7 +237,7 @@ Partial Public Class FormScan
                         _GdPictureImaging.SaveAsJPEG(_iImage, Path.Combine(DirectoryTrattosuccessivo, _outputConversion & "_" & _iPages & ".jpg"))
                         _GdPictureImaging.ReleaseGdPictureImage(_iImage)
                     End If
-                Loop While _GdPictureImaging.TwainGetState() > 5
+                Loop While _GdPictureImaging.TwainGetState() > GdPicture.TwainStatus.TWAIN_SOURCE_ENABLED
             End If
             _GdPictureImaging.TwainCloseSource()
         Else
