@@ -168,17 +168,11 @@ Public Class FullTextSearchCriteriaBuilder
                                     o = New ContainsOperator(s, o)
                                 End If
 
-                                ' Only the increment of i matters; the Math.Max result is
-                                ' discarded.
-                                Math.Max(System.Threading.Interlocked.Increment(i), i - 1)
+                                i += 1
 
                             End While
 
-                            If Not o Is Nothing Then
-                                cg.Operands.Add(o)
-                            Else
-                                cg.Operands.Add(o)
-                            End If
+                            cg.Operands.Add(o)
 
                         Next sCampo
 
@@ -198,24 +192,24 @@ Public Class FullTextSearchCriteriaBuilder
     ''' Each word matches anywhere in the field. A blank field name or blank word adds no operand.
     ''' If all are blank, the returned group is empty.
     ''' </summary>
-    Private Function AnalizzaString(ByVal listcheck As String, ByVal stringaTest() As String) As CriteriaOperator
+    Private Function AnalizzaString(ByVal campo As String, ByVal parole() As String) As CriteriaOperator
 
         Dim p As String
-        Dim go2 As New GroupOperator
+        Dim gruppo As New GroupOperator
 
-        go2.OperatorType = GetFilterOperator()
+        gruppo.OperatorType = GetFilterOperator()
 
-        For Each p In stringaTest
+        For Each p In parole
 
-            If listcheck.Trim <> "" Then
+            If campo.Trim <> "" Then
                 If p.Trim <> "" Then
-                    go2.Operands.Add(New BinaryOperator(listcheck, "%" & p & "%", BinaryOperatorType.Like))
+                    gruppo.Operands.Add(New BinaryOperator(campo, "%" & p & "%", BinaryOperatorType.Like))
                 End If
             End If
 
         Next
 
-        Return go2
+        Return gruppo
 
     End Function
 

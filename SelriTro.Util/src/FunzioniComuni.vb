@@ -93,28 +93,28 @@ Public Module FunzioniComuni
 
   Public Function Returnlingua(ByVal filetraduzione As String) As String
     Dim stringa As String = ""
-    Dim xmlreadr As Xml.XmlTextReader = Nothing
+    Dim lettoreXml As Xml.XmlTextReader = Nothing
     Try
-      xmlreadr = New Xml.XmlTextReader(filetraduzione)
+      lettoreXml = New Xml.XmlTextReader(filetraduzione)
       ' With no resolver, external DTDs and entities referenced by the file are not fetched.
-      xmlreadr.XmlResolver = Nothing
-      Dim kk As Boolean = False
+      lettoreXml.XmlResolver = Nothing
+      Dim radiceTrovata As Boolean = False
       ' The language is the name of the first element, the root. A file with no element yields
       ' an empty string.
-      While xmlreadr.Read
-        If xmlreadr.NodeType = Xml.XmlNodeType.Element Then
-          If kk = False Then
-            kk = True
-            stringa = xmlreadr.Name
+      While lettoreXml.Read
+        If lettoreXml.NodeType = Xml.XmlNodeType.Element Then
+          If radiceTrovata = False Then
+            radiceTrovata = True
+            stringa = lettoreXml.Name
             Exit While
           Else
             Continue While
           End If
         End If
       End While
-      xmlreadr.Close()
+      lettoreXml.Close()
     Catch ex As Exception
-      If xmlreadr IsNot Nothing Then xmlreadr.Close()
+      If lettoreXml IsNot Nothing Then lettoreXml.Close()
       ' On any read or parse error the literal "9358" is returned in place of a name, so callers
       ' must tell it apart from a real value.
       Return "9358"
@@ -148,26 +148,23 @@ Public Module FunzioniComuni
   End Function
 
   Public Function DataPrimoGiornoMese(ByVal data As Date) As DateTime
-    Dim giorno, mese, anno As Int32
-    giorno = data.Day
+    Dim mese, anno As Int32
     mese = data.Month
     anno = data.Year
     ' Built from its parts, so no culture reads it; the time part is midnight.
-    Dim datas As DateTime = New DateTime(anno, mese, 1)
-    Return datas
+    Return New DateTime(anno, mese, 1)
   End Function
 
   Public Function DecimaleToStringsenzaVirgola(ByVal valoredecimale As Decimal) As String
     ' Str always writes a dot as decimal separator and a leading blank for non-negative values,
     ' so only the ",00" added for whole numbers is removed; 12 gives "1200".
     Dim result As String = SoloDueDecimali(Str(valoredecimale))
-    Dim posizione As Integer = InStr(result, ",")
     result = Replace(result, ",", "")
     Return result
   End Function
 
   Public Function ConvertiSenzaChrSpeciali(ByVal nome As String) As String
-    Dim risultato As Integer
+    Dim posizione As Integer
     ' Trim runs on every pass, so blanks left at either end after a removal are trimmed as well.
     Dim stringa As String = Trim(nome)
     Dim i As Integer
@@ -176,9 +173,9 @@ Public Module FunzioniComuni
       ' Only the first occurrence is cut here, and the recursive call then scans the whole list
       ' again, so every listed character is removed. Recursion depth grows with the number of
       ' characters removed; "A.B-C" gives "ABC".
-      risultato = InStr(stringa, elementi(i))
-      If risultato > 0 Then
-        stringa = String.Format("{0}{1}", Microsoft.VisualBasic.Left(stringa, risultato - 1), Microsoft.VisualBasic.Mid(stringa, risultato + 1))
+      posizione = InStr(stringa, elementi(i))
+      If posizione > 0 Then
+        stringa = String.Format("{0}{1}", Microsoft.VisualBasic.Left(stringa, posizione - 1), Microsoft.VisualBasic.Mid(stringa, posizione + 1))
         stringa = ConvertiSenzaChrSpeciali(stringa)
       End If
     Next
@@ -187,16 +184,16 @@ Public Module FunzioniComuni
 
 
   Public Function ConvertiSenzaChrSpecialiConSpazi(ByVal nome As String) As String
-    Dim risultato As Integer
+    Dim posizione As Integer
     ' Same removal as ConvertiSenzaChrSpeciali, but inner spaces are kept; only the ends are
     ' trimmed on every pass.
     Dim stringa As String = Trim(nome)
     Dim i As Integer
     Dim elementi() As String = {"'", ".", ",", "-", "+", "/", "*", "#", "°", "[", "]", "(", ")", "{", "}", "\", "%", "£", "&", "$", "!", "?"}
     For i = 0 To elementi.Length - 1
-      risultato = InStr(stringa, elementi(i))
-      If risultato > 0 Then
-        stringa = String.Format("{0}{1}", Microsoft.VisualBasic.Left(stringa, risultato - 1), Microsoft.VisualBasic.Mid(stringa, risultato + 1))
+      posizione = InStr(stringa, elementi(i))
+      If posizione > 0 Then
+        stringa = String.Format("{0}{1}", Microsoft.VisualBasic.Left(stringa, posizione - 1), Microsoft.VisualBasic.Mid(stringa, posizione + 1))
         stringa = ConvertiSenzaChrSpecialiConSpazi(stringa)
       End If
     Next
@@ -253,8 +250,7 @@ Public Module FunzioniComuni
     ' match this first block and get the white background too. Disabled editors show blue text,
     ' enabled ones black, and controls of other types are untouched.
     If TypeOf control Is DevExpress.XtraEditors.TextEdit Then
-      Dim xx As New DevExpress.XtraEditors.TextEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.TextEdit = control
       xx.Enabled = attivo
       xx.BackColor = Color.White
       If attivo = True Then
@@ -265,8 +261,7 @@ Public Module FunzioniComuni
       End If
     End If
     If TypeOf control Is DevExpress.XtraEditors.CheckEdit Then
-      Dim xx As New DevExpress.XtraEditors.CheckEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.CheckEdit = control
       xx.Enabled = attivo
 
       If attivo = True Then
@@ -276,8 +271,7 @@ Public Module FunzioniComuni
       End If
     End If
     If TypeOf control Is DevExpress.XtraEditors.LookUpEdit Then
-      Dim xx As New DevExpress.XtraEditors.LookUpEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.LookUpEdit = control
       xx.Enabled = attivo
       If attivo = True Then
 
@@ -287,8 +281,7 @@ Public Module FunzioniComuni
       End If
     End If
     If TypeOf control Is DevExpress.XtraEditors.ImageEdit Then
-      Dim xx As New DevExpress.XtraEditors.ImageEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.ImageEdit = control
       xx.Enabled = attivo
       If attivo = True Then
 
@@ -299,8 +292,7 @@ Public Module FunzioniComuni
     End If
 
     If TypeOf control Is DevExpress.XtraEditors.ImageComboBoxEdit Then
-      Dim xx As New DevExpress.XtraEditors.ImageComboBoxEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.ImageComboBoxEdit = control
       xx.Enabled = attivo
       If attivo = True Then
         xx.ForeColor = Color.Black
@@ -309,8 +301,7 @@ Public Module FunzioniComuni
       End If
     End If
     If TypeOf control Is DevExpress.XtraEditors.PictureEdit Then
-      Dim xx As New DevExpress.XtraEditors.PictureEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.PictureEdit = control
       xx.Enabled = attivo
       If attivo = True Then
         xx.ForeColor = Color.Black
@@ -319,8 +310,7 @@ Public Module FunzioniComuni
       End If
     End If
     If TypeOf control Is DevExpress.XtraEditors.MemoEdit Then
-      Dim xx As New DevExpress.XtraEditors.MemoEdit
-      xx = control
+      Dim xx As DevExpress.XtraEditors.MemoEdit = control
       xx.Enabled = attivo
       If attivo = True Then
         xx.ForeColor = Color.Black

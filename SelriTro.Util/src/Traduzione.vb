@@ -170,14 +170,14 @@ Public Module Traduzione
     End Sub
 
     Public Sub TraduciControllo(ByVal pannello As DevExpress.XtraLayout.LayoutControlGroup)
-        Dim ccomp As DevExpress.XtraLayout.LayoutControlItem
+        Dim voce As DevExpress.XtraLayout.LayoutControlItem
         Dim nome As String
         Dim testoprec As String
         Dim k As Integer
         ' A "TIT" prefix is stripped before lookup, e.g. "TITAnagrafica" becomes the key
         ' "Anagrafica".
         If Left(pannello.Name.ToString, 3) = "TIT" Then
-            pannello.Text = Rl(String.Format("{0}", Mid(pannello.Name.ToString, 4)))
+            pannello.Text = Rl(Mid(pannello.Name.ToString, 4))
         Else
             pannello.Text = Rl(pannello.Name.ToString)
         End If
@@ -186,20 +186,20 @@ Public Module Traduzione
         ' Only items directly in this group are handled. Nested groups are not recursed into.
         For k = 0 To pannello.Items.Count - 1
             If TypeOf pannello(k) Is DevExpress.XtraLayout.LayoutControlItem Then
-                ccomp = pannello(k)
-                If Left(ccomp.Name, 3) = "LBL" Then
+                voce = pannello(k)
+                If Left(voce.Name, 3) = "LBL" Then
 
                     ' "LBLNome" is looked up as "Nome".
-                    nome = Mid(ccomp.Name, 4)
-                    testoprec = ccomp.Text
-                    ccomp.Text = Rl(String.Format("{0}", nome))
+                    nome = Mid(voce.Name, 4)
+                    testoprec = voce.Text
+                    voce.Text = Rl(nome)
 
                     ' A name missing from the table counts as untranslated, and the previous
                     ' caption is restored.
                     If APP_LanguageItems Is Nothing OrElse Not APP_LanguageItems.ContainsKey(UCase(nome)) Then
-                        ccomp.Text = testoprec
+                        voce.Text = testoprec
                     Else
-                        ccomp.CustomizationFormText = ccomp.Text
+                        voce.CustomizationFormText = voce.Text
                     End If
 
                 End If
@@ -210,12 +210,12 @@ Public Module Traduzione
 
     Public Sub TraduciControllo(ByVal form As DevExpress.XtraLayout.LayoutControl)
         Dim lookup As LookUpEdit
-        Dim icontr As Control
+        Dim controllo As Control
         Dim pos As Integer
         Dim k As Integer
-        For Each icontr In form.Controls
-            If TypeOf (icontr) Is DevExpress.XtraEditors.LookUpEdit Then
-                lookup = icontr
+        For Each controllo In form.Controls
+            If TypeOf (controllo) Is DevExpress.XtraEditors.LookUpEdit Then
+                lookup = controllo
                 ' Set on every lookup found, whether or not it has columns.
                 lookup.Properties.AllowNullInput = False
                 For k = 0 To lookup.Properties.Columns.Count - 1
@@ -237,12 +237,12 @@ Public Module Traduzione
 
     Public Sub TraduciControllo(ByVal grid As DevExpress.XtraGrid.GridControl)
         Dim lookup As RepositoryItemLookUpEdit
-        Dim icomp As Object
+        Dim elemento As Object
         ' Only repository lookup editors are touched. Their columns follow the same underscore
         ' rule.
-        For Each icomp In grid.RepositoryItems
-            If TypeOf (icomp) Is DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit Then
-                lookup = icomp
+        For Each elemento In grid.RepositoryItems
+            If TypeOf (elemento) Is DevExpress.XtraEditors.Repository.RepositoryItemLookUpEdit Then
+                lookup = elemento
                 lookup.AllowNullInput = False
                 TraduciControllo(lookup)
             End If
@@ -267,13 +267,13 @@ Public Module Traduzione
 
     Public Sub TraduciControllo(ByVal lookup As DevExpress.XtraEditors.LookUpEdit)
         Dim pos As Integer
-        Dim k As LookUpColumnInfo
-        For Each k In lookup.Properties.Columns
-            pos = InStrRev(k.FieldName.ToString, "_")
+        Dim col As LookUpColumnInfo
+        For Each col In lookup.Properties.Columns
+            pos = InStrRev(col.FieldName.ToString, "_")
             If pos > 0 Then
-                k.Caption = Rl(String.Format("TIT_{0}", Mid(k.FieldName.ToString, pos + 1)))
+                col.Caption = Rl(String.Format("TIT_{0}", Mid(col.FieldName.ToString, pos + 1)))
             Else
-                k.Caption = Rl(String.Format("TIT_{0}", k.FieldName))
+                col.Caption = Rl(String.Format("TIT_{0}", col.FieldName))
             End If
         Next
     End Sub

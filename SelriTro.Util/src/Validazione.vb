@@ -17,10 +17,10 @@ Public Module Validazione
 
         ' Nothing compares equal to "" in Visual Basic, so an empty or Nothing address passes.
         ' Presence is checked separately by ValidaIsPresent.
-        If stringa = “” Then Return True
+        If stringa = "" Then Return True
         ' Only the presence of "@" and "." anywhere in the text is tested, in any order: "a.b@c"
         ' passes, "x@y" fails.
-        If InStr(stringa, “@”) = 0 Or InStr(stringa, “.”) = 0 Then
+        If InStr(stringa, "@") = 0 Or InStr(stringa, ".") = 0 Then
             Return False
         Else
             Return True
@@ -36,7 +36,7 @@ Public Module Validazione
 
         ' Empty or Nothing passes. Only the length is tested, not the characters, so any
         ' 11-character text passes.
-        If stringa = “” Then Return True
+        If stringa = "" Then Return True
         If Len(stringa) <> 11 Then Return False
         Return True
 
@@ -49,7 +49,7 @@ Public Module Validazione
     Public Function IsCodicefiscale(ByVal stringa As String) As Boolean
 
         ' Empty or Nothing passes. Otherwise exactly 16 characters of any kind are required.
-        If stringa = “” Then Return True
+        If stringa = "" Then Return True
         If Len(stringa) <> 16 Then Return False
 
         Return True

@@ -7,19 +7,15 @@ Imports DevExpress.XtraEditors.Repository
 <LicenseProvider(GetType(RegistroDLX))> _
 Public Module Caricacombobox
     Public Function CaricaCmbStampanti(ByRef cmb As RepositoryItemComboBox) As DevExpress.XtraEditors.Repository.RepositoryItemComboBox
-        Dim posizione As Integer = 0
-
         For Each strPrinter As String In PrinterSettings.InstalledPrinters
-            cmb.Items.Add(strPrinter.ToString)
+            cmb.Items.Add(strPrinter)
         Next
         Return cmb
 
     End Function
     Public Function CaricaCmbStampanti(ByRef cmb As ComboBoxEdit) As ComboBoxEdit
-        Dim posizione As Integer = 0
-
         For Each strPrinter As String In PrinterSettings.InstalledPrinters
-            cmb.Properties.Items.Add(strPrinter.ToString)
+            cmb.Properties.Items.Add(strPrinter)
         Next
         Return cmb
 

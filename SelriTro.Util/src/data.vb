@@ -10,6 +10,6 @@ Public Class Data
     End Sub
 
     Public Shared Function DataAlRovescio(ByVal data As Date) As String
-        Return String.Format("{0}{1}{2}", data.Year.ToString.PadLeft(4, "0"c), data.Month.ToString.PadLeft(2, "0"c), String.Format("{0}", data.Day.ToString.PadLeft(2, "0"c)))
+        Return String.Format("{0}{1}{2}", data.Year.ToString.PadLeft(4, "0"c), data.Month.ToString.PadLeft(2, "0"c), data.Day.ToString.PadLeft(2, "0"c))
     End Function
 End Class
