@@ -380,8 +380,8 @@ Partial Public Class FormScan
             _GdPictureImaging.OCRTesseractReinit()
             _GdPictureImaging.OCRTesseractSetPassCount(Conta_Pass_OCR)
             Immaginepresente = False
-            ' The name is asked for only once. Later scans reuse the same name and folder, so they
-            ' target the same PDF path.
+            ' VisualizzaImpostazione has just cleared _outputConversion, so a name is always asked
+            ' for here, as in PdfMultipagina.
             If String.IsNullOrEmpty(_outputConversion) Then
                 _outputConversion = AccettaNomeFile(EnumTipofile.pdf)
             End If
